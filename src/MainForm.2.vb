@@ -1,0 +1,44 @@
+Imports System.ComponentModel
+
+Partial Friend NotInheritable Class MainForm
+	Inherits System.Windows.Forms.Form
+
+	Private frd As FONTResData = New FONTResData
+	''' <summary>
+	''' Bounds are upper indexes, so strNameID(22) holds 23 entries, indexes 0 to 22.
+	''' </summary>
+	Dim strNameID(22) As String
+	Dim mlid(150) As MacLanguageID
+	Dim wlid(133) As WinLanguageID
+	Dim strT1Ext(6) As String
+	Dim mintStats(6) As Integer
+	Dim mintDupes(6) As Integer
+	Dim mstrMRU(5) As String
+	Dim tlog(1000) As TransactionLog
+	''' <summary>
+	''' The Mac constants below reuse these same Windows code-page numbers.
+	''' </summary>
+	Dim SHIFT_JIS As Integer = 932
+	Dim SIMPLIFIED_CHINESE As Integer = 936
+	Dim TRADITIONAL_CHINESE As Integer = 950
+	Dim KOREAN_WANSUNG As Integer = 949
+	Dim KOREAN_JOHAB As Integer = 1361
+	Dim JAPANESE_MAC As Integer = 932
+	Dim TRADITIONAL_CHINESE_MAC As Integer = 950
+	Dim KOREAN_MAC As Integer = 949
+	Dim SIMPLIFIED_CHINESE_MAC As Integer = 936
+
+	Public Sub New()
+		InitializeComponent()
+	End Sub
+
+	<System.Diagnostics.DebuggerNonUserCode()> _
+	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+		' Only explicit disposal releases components; finalizer calls skip them.
+		If disposing AndAlso components IsNot Nothing Then
+			components.Dispose()
+		End If
+		MyBase.Dispose(disposing)
+	End Sub
+
+End Class

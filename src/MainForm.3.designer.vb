@@ -1,0 +1,54 @@
+Partial Friend NotInheritable Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmnuSSHide As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tstMain As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents tbtnFolderRenameAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFolderMoveAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFolderCopyAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbFolderListAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileInfo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileSample As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileProperties As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileRename As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileViewLog As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileDeleteLog As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileViewXref As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileDeleteXref As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnViewRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnViewHide As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnToolsOptions As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbtnFileClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmnuTxtSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuTxtAFM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuTxtINF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuTxtPFB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuTxtPFM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbtnUnicode As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuHelpErrorLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuTxtPFA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsFM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuToolsOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbtnToolsFM As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Separator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuToolsTBCustomize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtFontNameInfo As System.Windows.Forms.TextBox
+    Friend WithEvents mnuFolderValidateAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSubValidateAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelValidate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDirFolderValidateAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDirSubValidateAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuDirSelValidate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbFolderValidateAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmnuTxtSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmnuTxtRenameToSel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewHexData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tvDirs As System.Windows.Forms.TreeView
+
+End Class
