@@ -39,6 +39,7 @@ Partial Friend NotInheritable Class MainForm
         Dim strToolbarLayout As String
         Dim cFSize As Integer
         Dim cButton As Integer
+        Dim cBitsPixel As Integer
         Dim i As Integer
         Dim cFont As Font
         Dim hDC As IntPtr
@@ -62,7 +63,7 @@ Partial Friend NotInheritable Class MainForm
             mi = 0
 
             ' Starts at indeterminate until a name check sets a real result.
-            intNameStatus = Renamer.ReturnCodes.rcIndeterminate
+            intNameStatus = UNKNOWN_NAME
 
             strOSVersion = GetWinVersion()
             ' Only the listed old Windows names, or an unknown result, count as older. Every other
@@ -152,10 +153,16 @@ Partial Friend NotInheritable Class MainForm
 
             If mblnNoTexture = False Then
                 ' check for 24 or more bit/pixel color (12 = BITSPIXEL)
-                hDC = Me.CreateGraphics.GetHdc
+                ActualGraphic = Me.CreateGraphics
+                hDC = ActualGraphic.GetHdc
+                cBitsPixel = MainModule.NativeMethods.GetDeviceCaps(hDC, 12)
+                ' The device context is handed back before the Graphics goes: Mono cannot dispose
+                ' or finalize a Graphics that still holds one.
+                ActualGraphic.ReleaseHdc(hDC)
+                ActualGraphic.Dispose()
                 ' Textured button images are set on every dialog only at 24 or more bits per
                 ' pixel. Otherwise the buttons keep their plain look.
-                If MainModule.NativeMethods.GetDeviceCaps(hDC, 12) >= 24 Then
+                If cBitsPixel >= 24 Then
                     mblnTexture = True
                     AboutForm.btnOK.BackgroundImage = My.Resources.Button98x37
                     CustomizeForm.btnAdd.BackgroundImage = My.Resources.Button98x37

@@ -639,7 +639,7 @@ Partial Friend Class MainForm
                 'Process at most five selected files.
                 If intFiles > 5 Then
                     MsgBox("No more than five selected files will be processed.", _
-                         MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, _
+                         MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
                          Application.ProductName & " View File Sample")
                     Exit Try
                 End If
@@ -665,7 +665,7 @@ Partial Friend Class MainForm
                         & strPath1 & "." & vbCrLf
                     msg &= "You must associate a viewer " _
                         & "with this file type in My Computer or Explorer."
-                    MsgBox(msg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, _
+                    MsgBox(msg, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, _
                          Application.ProductName & " View File Sample")
                 End If
 

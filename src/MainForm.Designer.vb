@@ -216,7 +216,7 @@ Partial Class MainForm
         Me.mnuMain.ContextMenuStrip = Me.cmnuTBStrip
         Me.mnuMain.Dock = System.Windows.Forms.DockStyle.None
         Me.mnuMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuView, Me.mnuAction, Me.mnuTools, Me.mnuHelp})
-        Me.mnuMain.Location = New System.Drawing.Point(0, 25)
+        Me.mnuMain.Location = New System.Drawing.Point(0, 0)
         Me.mnuMain.Name = "mnuMain"
         Me.mnuMain.Size = New System.Drawing.Size(775, 28)
         Me.mnuMain.TabIndex = 0
@@ -792,7 +792,7 @@ Partial Class MainForm
         Me.tbaToolbar.Dock = System.Windows.Forms.DockStyle.None
         Me.tbaToolbar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.tbaToolbar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbtnFolderRenameAll, Me.tbtnFolderMoveAll, Me.tbtnFolderCopyAll, Me.tbFolderListAll, Me.tbFolderValidateAll, Me.Separator1, Me.tbtnFileInfo, Me.tbtnFileSample, Me.tbtnFileProperties, Me.Separator2, Me.tbtnFileRename, Me.tbtnFileDelete, Me.Separator3, Me.tbtnFileViewLog, Me.tbtnFileDeleteLog, Me.Separator4, Me.tbtnFileViewXref, Me.tbtnFileDeleteXref, Me.Separator5, Me.tbtnUnicode, Me.tbtnViewRefresh, Me.tbtnViewHide, Me.Separator6, Me.tbtnToolsOptions, Me.tbtnToolsFM, Me.Separator7, Me.tbtnFileClose, Me.Separator8})
-        Me.tbaToolbar.Location = New System.Drawing.Point(0, 0)
+        Me.tbaToolbar.Location = New System.Drawing.Point(0, 28)
         Me.tbaToolbar.Name = "tbaToolbar"
         Me.tbaToolbar.Padding = New System.Windows.Forms.Padding(9, 0, 0, 0)
         Me.tbaToolbar.Size = New System.Drawing.Size(775, 25)

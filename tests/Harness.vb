@@ -1,0 +1,185 @@
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+''' <summary>
+''' What the tests share: one UI thread for every form, the program's private members, modal
+''' dialogs answered by pressing their buttons, and folders of test fonts.
+''' </summary>
+Friend Module Harness
+
+    Private pump As Control
+    Private uiThread As Thread
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    ''' <summary>Runs action on the UI thread and throws again what it throws.</summary>
+    Sub OnUI(ByVal action As Action)
+        If uiThread Is Nothing Then
+            Dim ready As New ManualResetEvent(False)
+            uiThread = New Thread(Sub()
+                                      pump = New Control()
+                                      pump.CreateControl()
+                                      ready.Set()
+                                      Application.Run()
+                                  End Sub)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+            ready.WaitOne()
+        End If
+        Dim failure As Exception = Nothing
+        pump.Invoke(New MethodInvoker(Sub()
+                                          Try
+                                              action()
+                                          Catch ex As Exception
+                                              failure = ex
+                                          End Try
+                                      End Sub))
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program's main form as MyApplication does, with the settings cleared first
+    ''' (the first-run help is marked as seen) and then the given ones saved.
+    ''' </summary>
+    Function StartMain(ParamArray settings As String()) As MainForm
+        Dim main As MainForm = Nothing
+        OnUI(Sub()
+                 Try
+                     DeleteSetting(My.Application.Info.Title)
+                 Catch
+                 End Try
+                 SaveSetting(My.Application.Info.Title, "Settings", "Install", "0")
+                 For i As Integer = 0 To settings.Length - 1 Step 2
+                     SaveSetting(My.Application.Info.Title, "Settings", settings(i), settings(i + 1))
+                 Next
+                 main = FontRenamer.My.MyProject.Forms.MainForm
+                 main.Show()
+                 Application.DoEvents()
+             End Sub)
+        Return main
+    End Function
+
+    ''' <summary>Closes the main form as the user would, which saves the settings.</summary>
+    Sub CloseMain(ByVal main As MainForm)
+        OnUI(Sub()
+                 main.Close()
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    ''' <summary>Calls a private method of the program, such as an event handler.</summary>
+    Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Dim m As MethodInfo = target.GetType().GetMethod(name, Flags)
+        Try
+            Return m.Invoke(target, args)
+        Catch ex As TargetInvocationException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>Calls an event handler with an empty EventArgs.</summary>
+    Sub Click(ByVal target As Object, ByVal handler As String)
+        CallPrivate(target, handler, target, EventArgs.Empty)
+    End Sub
+
+    Function GetPrivate(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, Flags).GetValue(target)
+    End Function
+
+    Sub SetPrivate(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, Flags).SetValue(target, value)
+    End Sub
+
+    ''' <summary>
+    ''' Runs action and presses, in turn, the named button of each modal dialog that opens
+    ''' meanwhile; returns what each dialog said. A dialog beyond the list is closed.
+    ''' </summary>
+    Function Answering(ByVal action As Action, ParamArray buttons As String()) As List(Of String)
+        Dim said As New List(Of String)
+        Dim answers As New Queue(Of String)(buttons)
+        Dim handled As New List(Of Form)
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
+                                           handled.Add(f)
+                                           said.Add(DialogText(f))
+                                           If answers.Count = 0 Then
+                                               f.Close()
+                                           Else
+                                               Press(f, answers.Dequeue())
+                                           End If
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return said
+    End Function
+
+    ''' <summary>The message of a message box, or the label texts of one of the program's dialogs.</summary>
+    Function DialogText(ByVal f As Form) As String
+        Dim field As FieldInfo = f.GetType().GetField("msgbox_text", Flags)
+        If field IsNot Nothing Then Return f.Text & ": " & CStr(field.GetValue(f))
+        Dim text As String = f.Text
+        For Each c As Control In f.Controls
+            If TypeOf c Is Label Then text &= ": " & c.Text
+        Next
+        Return text
+    End Function
+
+    ''' <summary>Presses a button found by its name, or by its caption without the access key.</summary>
+    Sub Press(ByVal f As Form, ByVal button As String)
+        Dim found As Control() = f.Controls.Find(button, True)
+        If found.Length > 0 Then
+            CType(found(0), Button).PerformClick()
+            Return
+        End If
+        Dim field As FieldInfo = f.GetType().GetField("buttons", Flags)
+        Dim candidates As IEnumerable(Of Button) = If(field IsNot Nothing,
+            CType(field.GetValue(f), Button()).Where(Function(b) b IsNot Nothing),
+            f.Controls.OfType(Of Button)())
+        For Each b As Button In candidates
+            If b.Text.Replace("&", "") = button Then
+                b.PerformClick()
+                Return
+            End If
+        Next
+        f.Close()
+    End Sub
+
+    ''' <summary>A new empty folder for one test.</summary>
+    Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "frtest", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' A new folder holding the hand-made fonts of shared/tools/make-test-fonts, whose path the
+    ''' environment variable TEST_FONT_TOOL gives; named files are kept and the others dropped.
+    ''' </summary>
+    Function TestFonts(ParamArray keep As String()) As String
+        Dim folder As String = NewFolder()
+        Dim tool As String = Environment.GetEnvironmentVariable("TEST_FONT_TOOL")
+        Using p As Process = Process.Start(New ProcessStartInfo("python3", """" & tool & """ """ & folder & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+        End Using
+        If keep.Length > 0 Then
+            For Each f As String In Directory.GetFiles(folder)
+                If Not keep.Contains(Path.GetFileName(f)) Then File.Delete(f)
+            Next
+        End If
+        Return folder
+    End Function
+
+End Module
