@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class MainForm
                 If My.Computer.FileSystem.FileExists(strCmd) Then
                     ' strCmd = filespec.ext
                     Dim intSlashLoc As Integer
-                    intSlashLoc = strCmd.LastIndexOf("\")
+                    intSlashLoc = strCmd.LastIndexOfAny(New Char() {"\"c, "/"c})
                     If intSlashLoc > -1 Then
                         ' strCmd = only path
                         strCmd = strCmd.Substring(0, intSlashLoc)

@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class MainForm
         ' confirmation.
         Try
             'write the error file if requested
-            di = My.Computer.FileSystem.GetDriveInfo(tvDirs.SelectedNode.FullPath)
+            di = My.Computer.FileSystem.GetDriveInfo(Path.GetPathRoot(tvDirs.SelectedNode.FullPath))
 
             'get a usable working directory
             'if CDROM, use C: drive, else same as drive being processed

@@ -503,6 +503,16 @@ Partial Friend NotInheritable Class MainForm
         UpdateStatus()
     End Sub
 
+    Private Sub tvDirs_DrawNode(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawTreeNodeEventArgs) _
+                                Handles tvDirs.DrawNode
+        ' Every node draws itself but the Unix root, whose text is empty so that the folder paths
+        ' start with a single separator; it is shown as "/".
+        e.DrawDefault = e.Node.Level > 0 OrElse e.Node.Text <> ""
+        If Not e.DrawDefault Then
+            TextRenderer.DrawText(e.Graphics, "/", tvDirs.Font, e.Bounds.Location, tvDirs.ForeColor)
+        End If
+    End Sub
+
     Private Sub tvDirs_BeforeExpand(sender As Object, e As System.Windows.Forms.TreeViewCancelEventArgs) _
                                 Handles tvDirs.BeforeExpand
         'add the subdirectories when a node is selected
@@ -573,7 +583,7 @@ Partial Friend NotInheritable Class MainForm
                 'Might be a disk image; so trim off the file name.
                 'Do not allow the user to drag/drop a file name. Treat it like a folder name only.
                 If My.Computer.FileSystem.FileExists(strFilename) Then
-                    intPosition = strFilename.LastIndexOf("\")
+                    intPosition = strFilename.LastIndexOfAny(New Char() {"\"c, "/"c})
                     'an error will be thrown if the position is < 0
                     If intPosition >= 0 Then
                         ' A dropped file is reduced to its folder. For example, C:\Fonts\a.ttf

@@ -144,9 +144,9 @@ Partial Friend Class MainForm
         ' same as the seven possible GetDriveType return values in Win32 API.
         '
         Try
-            ' Lowercased to match the node keys. The trailing backslash is trimmed because Split
+            ' Lowercased to match the node keys. The trailing separator is trimmed because Split
             ' on "c:\" would leave an empty last segment that matches no node.
-            strSelPath = strSelPath.ToLower(CurrentCulture).TrimEnd(New Char() {Chr(92)})     '92 = "\"
+            strSelPath = strSelPath.ToLower(CurrentCulture).TrimEnd(New Char() {Chr(92), "/"c})     '92 = "\"
             For Each drv As DriveInfo In DriveInfo.GetDrives
                 If drv.Name = "A:\" Then Continue For   'do not check floppy drive A
                 If drv.Name = "B:\" Then Continue For   'do not check floppy drive B
@@ -181,8 +181,9 @@ Partial Friend Class MainForm
                 End Select
 
                 ' "C:\" becomes "C:" for display. The lowercase Name "c:" is the key that the path
-                ' walk below looks up.
-                tn.Text = drv.Name.Trim(New Char() {Chr(92)})     '92 = "\"
+                ' walk below looks up. A Unix root "/" becomes "", so that the paths built from the
+                ' tree read "\tmp\fonts"; tvDirs_DrawNode shows it as "/".
+                tn.Text = drv.Name.Trim(New Char() {Chr(92), "/"c})     '92 = "\"
                 tn.Name = tn.Text.ToLower(CurrentCulture)
                 tvDirs.Nodes.Add(tn)
 
@@ -215,8 +216,9 @@ Partial Friend Class MainForm
         '
         Try
             ' Return inside this Try still runs the Finally, so EndUpdate is always paired with
-            ' the BeginUpdate above. With an empty path, no node is selected.
-            If strSelPath = "" Then Return
+            ' the BeginUpdate above. With an empty path, no node is selected, unless it names the
+            ' Unix root.
+            If strSelPath = "" AndAlso tvDirs.Nodes.IndexOfKey("") < 0 Then Return
             index2 = -1
             index1 = -1
             ' Cleared before reselecting. mnuFile_DropDownOpened reads this flag to disable delete
@@ -228,7 +230,7 @@ Partial Friend Class MainForm
             ' segment, so it is below the path length only while more segments follow. Example:
             ' for "c:\fonts" (length 8), "c:" gives -1+1+2 = 2, which is below 8, so that node is
             ' expanded; "fonts" gives 2+1+5 = 8, so the last node is selected but not expanded.
-            For Each _dir As String In strSelPath.Split(New Char() {Chr(92)})     '92 = "\"
+            For Each _dir As String In strSelPath.Split(New Char() {Chr(92), "/"c})     '92 = "\"
                 index2 += 1 + _dir.Length
                 ' Segments are matched against node Name keys. Drive keys are lowercase, which is
                 ' why the path was lowercased above. An unmatched segment gives -1, Item(-1)

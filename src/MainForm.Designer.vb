@@ -1158,6 +1158,7 @@ Partial Class MainForm
         Me.tvDirs.AllowDrop = True
         Me.tvDirs.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.tvDirs.ContextMenuStrip = Me.cmnuDirStrip
+        Me.tvDirs.DrawMode = System.Windows.Forms.TreeViewDrawMode.OwnerDrawText
         Me.tvDirs.HideSelection = False
         Me.tvDirs.ImageIndex = 0
         Me.tvDirs.ImageList = Me.imgMain

@@ -1,0 +1,72 @@
+/* Stand-in for the Windows shell (shell32.dll) under Mono on Linux, reached through the dllmap
+ * in FontRenamer.exe.config. The desktop shell and the programs it would start are not rebuilt:
+ * each request (verb and file) is reported on standard error, and the answer is success when the
+ * file exists and the Win32 "file not found" code (2) when it does not. */
+#include <stdio.h>
+#include <stdlib.h>
+#include <string.h>
+#include <unistd.h>
+#include "winapi.h"
+
+#define FOUND 42                /* above 32: success */
+#define FILE_NOT_FOUND 2
+#define RESULT_CHARS 260
+
+/* The program that FindExecutable names for every file. */
+static const char associated[] = "shell32 stand-in";
+
+static intptr_t answer(const char *verb, const uint16_t *file)
+{
+    char *path = path_from_utf16(file);
+    char *detail = malloc(strlen(path) + (verb ? strlen(verb) : 0) + 4);
+    sprintf(detail, "%s %s", verb && *verb ? verb : "(default)", path);
+    stub_report("ShellExecute", detail);
+    intptr_t result = access(path, F_OK) == 0 ? FOUND : FILE_NOT_FOUND;
+    free(detail);
+    free(path);
+    return result;
+}
+
+intptr_t ShellExecuteW(void *hwnd, const uint16_t *operation, const uint16_t *file,
+                       const uint16_t *parameters, const uint16_t *directory, int show)
+{
+    (void)hwnd; (void)parameters; (void)directory; (void)show;
+    char *verb = path_from_utf16(operation);
+    intptr_t result = answer(verb, file);
+    free(verb);
+    return result;
+}
+
+typedef struct {
+    uint32_t cbSize, fMask;
+    void *hwnd;
+    const uint16_t *lpVerb, *lpFile, *lpParameters, *lpDirectory;
+    int32_t nShow;
+    intptr_t hInstApp;
+    void *lpIDList;
+    const uint16_t *lpClass;
+    void *hkeyClass;
+    uint32_t dwHotKey;
+    void *hIcon, *hProcess;
+} SHELLEXECUTEINFOW;
+
+int ShellExecuteExW(SHELLEXECUTEINFOW *info)
+{
+    char *verb = path_from_utf16(info->lpVerb);
+    info->hInstApp = answer(verb, info->lpFile);
+    free(verb);
+    return info->hInstApp > 32;
+}
+
+intptr_t FindExecutableW(const uint16_t *file, const uint16_t *directory, uint16_t *result)
+{
+    (void)directory;
+    char *path = path_from_utf16(file);
+    stub_report("FindExecutable", path);
+    int found = access(path, F_OK) == 0;
+    free(path);
+    for (int i = 0; i < RESULT_CHARS; i++) result[i] = 0;
+    if (!found) return FILE_NOT_FOUND;
+    for (int i = 0; associated[i]; i++) result[i] = (uint16_t)associated[i];
+    return FOUND;
+}
