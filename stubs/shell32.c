@@ -15,11 +15,12 @@
 /* The program that FindExecutable names for every file. */
 static const char associated[] = "shell32 stand-in";
 
-static intptr_t answer(const char *verb, const uint16_t *file)
+/* Reports the request and answers it; path is a Linux path, and is freed. */
+static intptr_t answer(const char *verb, char *path)
 {
-    char *path = path_from_utf16(file);
-    char *detail = malloc(strlen(path) + (verb ? strlen(verb) : 0) + 4);
-    sprintf(detail, "%s %s", verb && *verb ? verb : "(default)", path);
+    const char *shown = verb && *verb ? verb : "(default)";
+    char *detail = malloc(strlen(shown) + strlen(path) + 2);
+    sprintf(detail, "%s %s", shown, path);
     stub_report("ShellExecute", detail);
     intptr_t result = access(path, F_OK) == 0 ? FOUND : FILE_NOT_FOUND;
     free(detail);
@@ -32,29 +33,31 @@ intptr_t ShellExecuteW(void *hwnd, const uint16_t *operation, const uint16_t *fi
 {
     (void)hwnd; (void)parameters; (void)directory; (void)show;
     char *verb = path_from_utf16(operation);
-    intptr_t result = answer(verb, file);
+    intptr_t result = answer(verb, path_from_utf16(file));
     free(verb);
     return result;
 }
 
+/* SHELLEXECUTEINFO is declared with CharSet.Auto, which Mono marshals on Linux as UTF-8 strings
+ * and binds to the name without a suffix. */
 typedef struct {
     uint32_t cbSize, fMask;
     void *hwnd;
-    const uint16_t *lpVerb, *lpFile, *lpParameters, *lpDirectory;
+    const char *lpVerb, *lpFile, *lpParameters, *lpDirectory;
     int32_t nShow;
     intptr_t hInstApp;
     void *lpIDList;
-    const uint16_t *lpClass;
+    const char *lpClass;
     void *hkeyClass;
     uint32_t dwHotKey;
     void *hIcon, *hProcess;
-} SHELLEXECUTEINFOW;
+} SHELLEXECUTEINFO;
 
-int ShellExecuteExW(SHELLEXECUTEINFOW *info)
+int ShellExecuteEx(SHELLEXECUTEINFO *info)
 {
-    char *verb = path_from_utf16(info->lpVerb);
-    info->hInstApp = answer(verb, info->lpFile);
-    free(verb);
+    char *path = strdup(info->lpFile ? info->lpFile : "");
+    for (char *c = path; *c; c++) if (*c == '\\') *c = '/';
+    info->hInstApp = answer(info->lpVerb, path);
     return info->hInstApp > 32;
 }
 

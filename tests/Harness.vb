@@ -12,13 +12,24 @@ Friend Module Harness
     Private uiThread As Thread
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    ''' <summary>Runs action on the UI thread and throws again what it throws.</summary>
+    Private ReadOnly answers As New Queue(Of String)
+    Private ReadOnly said As New List(Of String)
+    Private ReadOnly unexpected As New List(Of String)
+    Private ReadOnly handled As New List(Of Form)
+
+    ''' <summary>
+    ''' Runs action on the UI thread and throws again what it throws. A modal dialog that no
+    ''' Answering call expects is closed, and the test fails with what it said.
+    ''' </summary>
     Sub OnUI(ByVal action As Action)
         If uiThread Is Nothing Then
             Dim ready As New ManualResetEvent(False)
             uiThread = New Thread(Sub()
                                       pump = New Control()
                                       pump.CreateControl()
+                                      Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
+                                      AddHandler watch.Tick, AddressOf AnswerDialogs
+                                      watch.Start()
                                       ready.Set()
                                       Application.Run()
                                   End Sub)
@@ -29,6 +40,7 @@ Friend Module Harness
         End If
         Dim failure As Exception = Nothing
         pump.Invoke(New MethodInvoker(Sub()
+                                          unexpected.Clear()
                                           Try
                                               action()
                                           Catch ex As Exception
@@ -36,6 +48,26 @@ Friend Module Harness
                                           End Try
                                       End Sub))
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+        If unexpected.Count > 0 Then Throw New Xunit.Sdk.XunitException("Unexpected dialog: " & String.Join(" | ", unexpected))
+    End Sub
+
+    ''' <summary>Presses the next expected button of each modal dialog that opens.</summary>
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms
+            If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
+                handled.Add(f)
+                Dim text As String = DialogText(f)
+                If answers.Count = 0 Then
+                    unexpected.Add(text)
+                    f.Close()
+                Else
+                    said.Add(text)
+                    Press(f, answers.Dequeue())
+                End If
+                Exit For
+            End If
+        Next
+        handled.RemoveAll(Function(f) Not f.Visible)
     End Sub
 
     ''' <summary>
@@ -93,36 +125,21 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
-    ''' Runs action and presses, in turn, the named button of each modal dialog that opens
-    ''' meanwhile; returns what each dialog said. A dialog beyond the list is closed.
+    ''' Runs action (on the UI thread, inside OnUI) and presses, in turn, the named button of each
+    ''' modal dialog that opens meanwhile; returns what each dialog said.
     ''' </summary>
     Function Answering(ByVal action As Action, ParamArray buttons As String()) As List(Of String)
-        Dim said As New List(Of String)
-        Dim answers As New Queue(Of String)(buttons)
-        Dim handled As New List(Of Form)
-        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
-                                           handled.Add(f)
-                                           said.Add(DialogText(f))
-                                           If answers.Count = 0 Then
-                                               f.Close()
-                                           Else
-                                               Press(f, answers.Dequeue())
-                                           End If
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
+        answers.Clear()
+        said.Clear()
+        For Each b As String In buttons
+            answers.Enqueue(b)
+        Next
         Try
             action()
         Finally
-            timer.Stop()
-            timer.Dispose()
+            answers.Clear()
         End Try
-        Return said
+        Return New List(Of String)(said)
     End Function
 
     ''' <summary>The message of a message box, or the label texts of one of the program's dialogs.</summary>
@@ -180,6 +197,54 @@ Friend Module Harness
             Next
         End If
         Return folder
+    End Function
+
+    ''' <summary>Selects one file of the list and shows its font name information, as File > Info does.</summary>
+    Function InfoOf(ByVal main As MainForm, ByVal file As String) As String
+        Dim text As String = Nothing
+        OnUI(Sub()
+                 main.lstFiles.ClearSelected()
+                 main.lstFiles.SelectedItem = file
+                 Click(main, "mnuFileInfo_Click")
+                 text = main.txtFontNameInfo.Text
+             End Sub)
+        Return text
+    End Function
+
+    ''' <summary>
+    ''' Writes a PE .fon holding one RT_FONT resource a face name, made with windres and ld from
+    ''' binutils-mingw-w64; each resource carries the copyright "(c) n".
+    ''' </summary>
+    Sub MakePeFon(ByVal file As String, ParamArray faces As String())
+        Dim work As String = NewFolder()
+        Dim rc As New Text.StringBuilder
+        For i As Integer = 0 To faces.Length - 1
+            Dim fnt(116) As Byte
+            BitConverter.GetBytes(CShort(&H200)).CopyTo(fnt, 0)
+            Text.Encoding.ASCII.GetBytes("(c) " & (i + 1)).CopyTo(fnt, 6)
+            BitConverter.GetBytes(117).CopyTo(fnt, 105)
+            IO.File.WriteAllBytes(Path.Combine(work, i & ".fnt"), fnt.Concat(Text.Encoding.ASCII.GetBytes(faces(i) & vbNullChar)).ToArray())
+            rc.AppendLine((i + 1) & " FONT """ & i & ".fnt""")
+        Next
+        IO.File.WriteAllText(Path.Combine(work, "f.rc"), rc.ToString())
+        For Each command As String() In {New String() {"x86_64-w64-mingw32-windres", "--preprocessor=cat f.rc -O coff -o f.res"},
+                                         New String() {"x86_64-w64-mingw32-ld", "--dll -e 0 -s -o f.fon f.res"}}
+            Using p As Process = Process.Start(New ProcessStartInfo(command(0), command(1)) With {.WorkingDirectory = work, .UseShellExecute = False})
+                p.WaitForExit()
+            End Using
+        Next
+        IO.File.Copy(Path.Combine(work, "f.fon"), file)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the stand-ins' reports (stubs/: shell, help viewer) to a new file for one test and
+    ''' returns its path.
+    ''' </summary>
+    Function NewStubLog() As String
+        Dim log As String = Path.Combine(NewFolder(), "stub.log")
+        IO.File.WriteAllText(log, "")
+        Environment.SetEnvironmentVariable("STUB_LOG", log)
+        Return log
     End Function
 
 End Module

@@ -1,0 +1,49 @@
+''' <summary>J6 rename all, J7 validate and J8 list, on the selected folder.</summary>
+Public Class BatchActionTests
+
+    Private Const DejaVu As String = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"
+
+    Private Shared Function FilesOf(ByVal folder As String) As String()
+        Return Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub RenameAllNumbersDuplicatesConfirmsThemAndLogs()
+        Dim folder As String = TestFonts("min.ttf", "head.ttf", "min.otf")
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        OnUI(Sub() main.mnuFolderRenameAll.PerformClick())
+        CloseMain(main)
+        Assert.Equal(New String() {"FontRenamer.log", "Test(1).ttf", "Test.otf", "Test.ttf"}, FilesOf(folder))
+        Dim log As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.log"))
+        Assert.Contains("Performing limited second pass", log)
+        Assert.Contains("Confirming        " & folder.Replace("/", "\") & "\Test(1).ttf", log)
+    End Sub
+
+    <Fact>
+    Public Sub ValidateFlagsWhatCannotBeInstalledOnce()
+        Dim folder As String = TestFonts("min.ttf")
+        File.Copy(DejaVu, Path.Combine(folder, "DejaVuSans.ttf"))
+        For run As Integer = 1 To 2
+            Dim main As MainForm = StartMain("Path", folder)
+            OnUI(Sub() main.mnuFolderValidateAll.PerformClick())
+            CloseMain(main)
+        Next
+        Assert.Equal(New String() {"(INV)min.ttf", "DejaVuSans.ttf", "FontRenamer.log"}, FilesOf(folder))
+        Dim log As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.log"))
+        Assert.Contains("Able to install   ", log)
+        Assert.Contains("Invalid, renaming ", log)
+    End Sub
+
+    <Fact>
+    Public Sub ListWritesTheCrossReferenceOfNewAndOldNames()
+        Dim folder As String = TestFonts("min.ttf", "min.otf")
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        OnUI(Sub() main.mnuFolderListAll.PerformClick())
+        CloseMain(main)
+        Dim xref As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.htm"))
+        Assert.Contains(">Test.otf</A></TD><TD>min.otf</TD></TR>", xref)
+        Assert.Contains(">Test.ttf</A></TD><TD>min.ttf</TD></TR>", xref)
+        Assert.True(xref.IndexOf("Test.otf") < xref.IndexOf("Test.ttf"))
+    End Sub
+
+End Class

@@ -1,0 +1,17 @@
+''' <summary>J3: the font name information of the selected file.</summary>
+Public Class InfoTests
+
+    <Fact>
+    Public Sub InfoPanelShowsTheFacesAndCopyrightsOfAPeFon()
+        Dim folder As String = NewFolder()
+        MakePeFon(Path.Combine(folder, "pix.fon"), "Pixel Sans Bold", "Pixel Sans Italic")
+        Dim main As MainForm = StartMain("Path", folder, "Pattern", "*.fon")
+        Dim text As String = InfoOf(main, "pix.fon")
+        CloseMain(main)
+        Assert.Contains("New font file name:" & vbTab & "Pixel Sans Bold.fon", text)
+        Assert.Contains("Family name:" & vbTab & "Pixel Sans" & vbCrLf, text)
+        Assert.Contains("Face name 2:" & vbTab & "Pixel Sans Italic", text)
+        Assert.Contains("Copyright 2:" & vbTab & "(c) 2", text)
+    End Sub
+
+End Class

@@ -1,0 +1,33 @@
+''' <summary>J4: renaming the selected file after RenameForm's confirmation.</summary>
+Public Class RenameTests
+
+    Private Const DejaVu As String = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"
+
+    <Fact>
+    Public Sub SelectedFileTakesItsInternalNameAfterConfirmation()
+        Dim folder As String = NewFolder()
+        File.Copy(DejaVu, Path.Combine(folder, "x.ttf"))
+        Dim main As MainForm = StartMain("Path", folder)
+        OnUI(Sub()
+                 main.lstFiles.SelectedItem = "x.ttf"
+                 Dim said As List(Of String) = Answering(Sub() Click(main, "mnuFileRename_Click"), "btnYes")
+                 Assert.Contains("'x.ttf'", said.Single())
+             End Sub)
+        CloseMain(main)
+        Assert.Equal(New String() {"DejaVu Sans.ttf"}, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))
+    End Sub
+
+    <Fact>
+    Public Sub Type1CompanionsFollowAndCancelAllStops()
+        Dim folder As String = TestFonts("min.pfb", "min.pfm", "min.afm", "min.ttf")
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        OnUI(Sub()
+                 main.lstFiles.SelectedItem = "min.pfb"
+                 Answering(Sub() Click(main, "mnuFileRename_Click"), "btnYes", "btnYes", "btnAbort")
+             End Sub)
+        CloseMain(main)
+        Assert.Equal(New String() {"Test Regular.pfb", "Test Regular.pfm", "min.afm", "min.ttf"},
+                     Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal))
+    End Sub
+
+End Class
