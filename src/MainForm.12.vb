@@ -816,7 +816,7 @@ CheckExtension:
                                 intTempLenGet = intTempLenGet + 2
                             ElseIf strTempName.Substring(intTempLenGet, 1) = vbLf Then
                                 If strTempName.Substring(intTempLenGet + 1, 1) = vbCr Then
-                                    strTempName = strTempName.Substring(0, intTempLenGet) & vbCrLf & strTempName.Substring(intTempLenGet)
+                                    strTempName = strTempName.Substring(0, intTempLenGet) & vbCrLf & strTempName.Substring(intTempLenGet + 2)
                                 Else
                                     strTempName = strTempName.Substring(0, intTempLenGet) & vbCr & strTempName.Substring(intTempLenGet)
                                     intTempLen = intTempLen + 1
@@ -1432,7 +1432,7 @@ CheckExtension:
                     ' Limit the header to the comment section.
                     ii = strTempName.IndexOf("%%EndComments")
                     If ii >= 0 Then
-                        intTempLen = ii + 12
+                        intTempLen = ii + 13
                         strTempName = strTempName.Substring(0, intTempLen)
                     End If
 
@@ -1449,7 +1449,7 @@ CheckExtension:
                                 intTempLenGet = intTempLenGet + 2
                             ElseIf strTempName.Substring(intTempLenGet, 1) = vbLf Then
                                 If strTempName.Substring(intTempLenGet + 1, 1) = vbCr Then
-                                    strTempName = strTempName.Substring(0, intTempLenGet) & vbCrLf & strTempName.Substring(intTempLenGet)
+                                    strTempName = strTempName.Substring(0, intTempLenGet) & vbCrLf & strTempName.Substring(intTempLenGet + 2)
                                 Else
                                     strTempName = strTempName.Substring(0, intTempLenGet) & vbCr & strTempName.Substring(intTempLenGet)
                                     intTempLen = intTempLen + 1

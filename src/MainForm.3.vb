@@ -370,6 +370,8 @@ Partial Friend NotInheritable Class MainForm
                             Call RefreshFolderTree(My.Application.Info.DirectoryPath)
                         End If
                     End If
+                Else
+                    Call RefreshFolderTree("")
                 End If
 
                 If tvDirs.SelectedNode IsNot Nothing Then

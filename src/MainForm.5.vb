@@ -403,6 +403,22 @@ Partial Friend Class MainForm
 
     End Sub
 
+    Private Sub lstFiles_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
+        Handles lstFiles.MouseDown
+
+        ' A left press over an item records the item and a box of the system drag size around the
+        ' point; MouseMove starts the drag once the pointer leaves that box.
+        If e.Button = Windows.Forms.MouseButtons.Left _
+            AndAlso lstFiles.IndexFromPoint(e.X, e.Y) <> ListBox.NoMatches Then
+            indexOfItem = lstFiles.IndexFromPoint(e.X, e.Y)
+            Dim dragSize As Size = SystemInformation.DragSize
+            dragBox = New Rectangle(New Point(e.X - dragSize.Width \ 2, e.Y - dragSize.Height \ 2), dragSize)
+        Else
+            dragBox = Rectangle.Empty
+        End If
+
+    End Sub
+
     Private Sub lstFiles_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) _
         Handles lstFiles.MouseMove
         'Purpose:   Initiate drag-and-drop in the file list.

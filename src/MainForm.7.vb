@@ -61,9 +61,9 @@ Partial Friend NotInheritable Class MainForm
 			' specified in Options dialog
 			If OptionsForm.gchkFMPassDirOpt = CheckState.Checked Then
 				' Both paths are quoted so that paths with spaces reach the program as single
-				' arguments.
+				' arguments. The folder goes as a full path of this system.
 				strT = """" & strT & """ """ & _
-				  tvDirs.SelectedNode.FullPath & """"
+				  Path.GetFullPath(MakePath(tvDirs.SelectedNode.FullPath, "")) & """"
 			Else
 				strT = """" & strT & """"
 			End If

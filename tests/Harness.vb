@@ -12,10 +12,10 @@ Friend Module Harness
     Private uiThread As Thread
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private ReadOnly answers As New Queue(Of String)
+    Private ReadOnly answers As New Queue(Of Action(Of Form))
     Private ReadOnly said As New List(Of String)
     Private ReadOnly unexpected As New List(Of String)
-    Private ReadOnly handled As New List(Of Form)
+    Private ReadOnly handled As New Dictionary(Of Form, Date)
 
     ''' <summary>
     ''' Runs action on the UI thread and throws again what it throws. A modal dialog that no
@@ -54,20 +54,27 @@ Friend Module Harness
     ''' <summary>Presses the next expected button of each modal dialog that opens.</summary>
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms
-            If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) Then
-                handled.Add(f)
+            If f.Modal AndAlso f.Visible AndAlso handled.ContainsKey(f) AndAlso Now > handled(f).AddSeconds(10) Then
+                unexpected.Add("still open: " & DialogText(f))
+                f.Close()
+                Exit For
+            End If
+            If f.Modal AndAlso f.Visible AndAlso Not handled.ContainsKey(f) Then
+                handled.Add(f, Now)
                 Dim text As String = DialogText(f)
                 If answers.Count = 0 Then
                     unexpected.Add(text)
                     f.Close()
                 Else
                     said.Add(text)
-                    Press(f, answers.Dequeue())
+                    answers.Dequeue()(f)
                 End If
                 Exit For
             End If
         Next
-        handled.RemoveAll(Function(f) Not f.Visible)
+        For Each f As Form In handled.Keys.Where(Function(k) Not k.Visible).ToList()
+            handled.Remove(f)
+        Next
     End Sub
 
     ''' <summary>
@@ -77,6 +84,10 @@ Friend Module Harness
     Function StartMain(ParamArray settings As String()) As MainForm
         Dim main As MainForm = Nothing
         OnUI(Sub()
+                 ' A main form that a failed test left open goes first.
+                 For Each open As MainForm In Application.OpenForms.OfType(Of MainForm)().ToList()
+                     open.Close()
+                 Next
                  Try
                      DeleteSetting(My.Application.Info.Title)
                  Catch
@@ -125,14 +136,19 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
-    ''' Runs action (on the UI thread, inside OnUI) and presses, in turn, the named button of each
-    ''' modal dialog that opens meanwhile; returns what each dialog said.
+    ''' Runs action (on the UI thread, inside OnUI) and answers, in turn, each modal dialog that
+    ''' opens meanwhile: a String presses the button of that name or caption, an Action(Of Form)
+    ''' does what it does with the dialog. Returns what each dialog said.
     ''' </summary>
-    Function Answering(ByVal action As Action, ParamArray buttons As String()) As List(Of String)
+    Function Answering(ByVal action As Action, ParamArray replies As Object()) As List(Of String)
         answers.Clear()
         said.Clear()
-        For Each b As String In buttons
-            answers.Enqueue(b)
+        For Each reply As Object In replies
+            Dim button As String = TryCast(reply, String)
+            Dim handler As [Delegate] = TryCast(reply, [Delegate])
+            answers.Enqueue(Sub(f As Form)
+                                If handler Is Nothing Then Press(f, button) Else handler.DynamicInvoke(f)
+                            End Sub)
         Next
         Try
             action()

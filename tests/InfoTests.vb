@@ -14,4 +14,16 @@ Public Class InfoTests
         Assert.Contains("Copyright 2:" & vbTab & "(c) 2", text)
     End Sub
 
+    <Fact>
+    Public Sub HeadersKeepTheirLastCommentAndTurnLfCrIntoOneLineBreak()
+        Dim folder As String = TestFonts("min.eps", "lfcr.pfb")
+        Dim main As MainForm = StartMain("Path", folder, "Pattern", "*.pfb;*.eps", "ValidateOpt", "0")
+        Dim eps As String = InfoOf(main, "min.eps")
+        Dim pfb As String = InfoOf(main, "lfcr.pfb")
+        CloseMain(main)
+        Assert.EndsWith("%%EndComments", eps)
+        Assert.Contains("New file name:" & vbTab & "MyTitle", eps)
+        Assert.Contains("T" & vbCrLf & "/FullName (LFCR Test) readonly def" & vbCrLf & "/x 1 def" & vbCrLf, pfb)
+    End Sub
+
 End Class

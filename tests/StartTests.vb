@@ -13,4 +13,18 @@ Public Class StartTests
         CloseMain(main)
     End Sub
 
+    <Fact>
+    Public Sub WithoutStartInLastFolderTheDrivesAreShown()
+        Dim main As MainForm = StartMain("LastPathOpt", "0")
+        OnUI(Sub() Assert.NotEmpty(main.tvDirs.Nodes))
+        CloseMain(main)
+    End Sub
+
+    <Fact>
+    Public Sub FirstRunOpensBeforeYouBeginOnce()
+        Dim main As MainForm = StartMain("Install", "-1")
+        CloseMain(main)
+        Assert.Equal("0", GetSetting(My.Application.Info.Title, "Settings", "Install"))
+    End Sub
+
 End Class

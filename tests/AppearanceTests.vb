@@ -1,0 +1,27 @@
+''' <summary>J12: text font size, colours and defaults, saved and restored.</summary>
+Public Class AppearanceTests
+
+    <Fact>
+    Public Sub FontSizeKeysAndBackColourAreSavedRestoredAndReset()
+        Dim main As MainForm = StartMain("Path", NewFolder(), "FontSize", "10", "BackARGB", CStr(Color.LightBlue.ToArgb()))
+        OnUI(Sub()
+                 Assert.Equal(Color.LightBlue.ToArgb(), main.lstFiles.BackColor.ToArgb())
+                 CallPrivate(main, "MainForm_KeyDown", main, New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.OemPeriod))
+                 Assert.Equal(11.0F, main.txtFontNameInfo.Font.Size)
+             End Sub)
+        CloseMain(main)
+        main = StartMain()
+        OnUI(Sub() Assert.Equal(8.0F, main.tvDirs.Font.Size))
+        CloseMain(main)
+        main = StartMain("Path", NewFolder(), "FontSize", "11")
+        OnUI(Sub()
+                 CallPrivate(main, "MainForm_KeyDown", main, New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.Oemcomma))
+                 Assert.Equal("10", GetSetting(My.Application.Info.Title, "Settings", "FontSize"))
+                 main.mnuViewDefaults.PerformClick()
+                 Assert.Equal(8.0F, main.lstFiles.Font.Size)
+                 Assert.Equal("8", GetSetting(My.Application.Info.Title, "Settings", "FontSize"))
+             End Sub)
+        CloseMain(main)
+    End Sub
+
+End Class

@@ -1,0 +1,34 @@
+''' <summary>J13: hiding the panels and bars, and customizing the toolbar.</summary>
+Public Class LayoutTests
+
+    <Fact>
+    Public Sub HiddenBarsAndACustomizedToolbarAreSavedAndRestored()
+        Dim main As MainForm = StartMain("Path", NewFolder(), "Collapsed", "False")
+        OnUI(Sub()
+                 main.mnuViewHide.PerformClick()
+                 main.mnuViewSSHide.PerformClick()
+                 main.mnuViewMenuHide.PerformClick()
+                 Assert.False(main.cmnuTBHide.Enabled)
+                 Answering(Sub() Click(main, "mnuViewTBCustomize_Click"),
+                           Sub(f As Form)
+                               Press(f, "btnReset")
+                               Press(f, "btnOK")
+                           End Sub)
+             End Sub)
+        Dim layout As String = GetSetting(My.Application.Info.Title, "Settings", "ToolbarLayout")
+        CloseMain(main)
+        Assert.Equal(28, layout.Length)
+        Assert.Equal(27 + 32 + 100, Asc(layout(27)))
+        main = StartMain("Collapsed", "True", "MenuVisible", "False", "StatusbarVisible", "False", "ToolbarLayout", layout)
+        OnUI(Sub()
+                 Assert.True(main.splV.Panel2Collapsed)
+                 Assert.False(main.mnuMain.Visible)
+                 Assert.False(main.stsStatus.Visible)
+                 Assert.True(main.tbaToolbar.Visible)
+                 Assert.False(main.Separator8.Available)
+                 Assert.True(main.tbtnFileClose.Available)
+             End Sub)
+        CloseMain(main)
+    End Sub
+
+End Class

@@ -1,0 +1,30 @@
+''' <summary>J14: the Options dialog.</summary>
+Public Class OptionsTests
+
+    <Fact>
+    Public Sub OkSavesTheChangedFileTypesAndRelistsCancelKeepsThem()
+        Dim folder As String = TestFonts("min.ttf", "min.otf", "min.fon")
+        Dim main As MainForm = StartMain("Path", folder)
+        OnUI(Sub()
+                 Assert.Equal(New String() {"min.otf", "min.ttf"}, main.lstFiles.Items.Cast(Of String).OrderBy(Function(s) s))
+                 Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               Dim options As OptionsForm = Assert.IsType(Of OptionsForm)(f)
+                               options.chkOTF.Checked = False
+                               options.chkFON.Checked = True
+                               Press(f, "btnOK")
+                           End Sub)
+                 Assert.Equal(New String() {"min.fon", "min.ttf"}, main.lstFiles.Items.Cast(Of String).OrderBy(Function(s) s))
+                 Assert.Equal("*.ttf;*.ttc;*.pfb;*.fon", GetSetting(My.Application.Info.Title, "Settings", "Pattern"))
+                 Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               CType(f, OptionsForm).chkTTF.Checked = False
+                               Press(f, "btnCancel")
+                           End Sub)
+                 Assert.Equal("*.ttf;*.ttc;*.pfb;*.fon", GetSetting(My.Application.Info.Title, "Settings", "Pattern"))
+                 Assert.Contains("min.ttf", main.lstFiles.Items.Cast(Of String))
+             End Sub)
+        CloseMain(main)
+    End Sub
+
+End Class

@@ -1,0 +1,52 @@
+Imports System.Runtime.InteropServices
+
+''' <summary>J18 dragging a file out of the list, J19 volume messages and J20 closing.</summary>
+Public Class WindowTests
+
+    <Fact>
+    Public Sub ALeftPressOnAFileArmsTheDragOfThatFile()
+        Dim folder As String = TestFonts("min.ttf", "min.otf")
+        Dim main As MainForm = StartMain("Path", folder)
+        OnUI(Sub()
+                 Dim second As Rectangle = main.lstFiles.GetItemRectangle(1)
+                 CallPrivate(main.lstFiles, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, second.X + 2, second.Y + 2, 0))
+                 Assert.Equal(1, GetPrivate(main, "indexOfItem"))
+                 Assert.True(CType(GetPrivate(main, "dragBox"), Rectangle).Contains(second.X + 2, second.Y + 2))
+                 CallPrivate(main.lstFiles, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, second.X + 2, second.Y + 2, 0))
+                 Assert.Equal(Rectangle.Empty, GetPrivate(main, "dragBox"))
+             End Sub)
+        CloseMain(main)
+    End Sub
+
+    <Fact>
+    Public Sub AVolumeArrivingRefreshesTheFileList()
+        Dim folder As String = TestFonts("min.ttf")
+        Dim main As MainForm = StartMain("Path", folder)
+        OnUI(Sub()
+                 File.Copy(Path.Combine(folder, "min.ttf"), Path.Combine(folder, "new.ttf"))
+                 Dim volume As IntPtr = Marshal.AllocHGlobal(32)
+                 Try
+                     Marshal.StructureToPtr(New DEV_BROADCAST_VOLUME With {.dbcv_size = 18, .dbcv_devicetype = 2}, volume, False)
+                     CallPrivate(main, "WndProc", Message.Create(main.Handle, &H219, New IntPtr(&H8000), volume))
+                 Finally
+                     Marshal.FreeHGlobal(volume)
+                 End Try
+                 Assert.Contains("new.ttf", main.lstFiles.Items.Cast(Of String))
+             End Sub)
+        CloseMain(main)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingSavesTheFolderAndOffersToDeleteTheLog()
+        Dim folder As String = TestFonts("min.ttf")
+        File.WriteAllText(Path.Combine(folder, "FontRenamer.log"), "log")
+        Dim main As MainForm = StartMain("Path", folder, "LogDelOpt", "1", "RecycleBinOpt", "0")
+        OnUI(Sub()
+                 Dim said As List(Of String) = Answering(Sub() main.Close(), "Yes")
+                 Assert.Contains("delete the Font Renamer log file", said.Single())
+             End Sub)
+        Assert.False(File.Exists(Path.Combine(folder, "FontRenamer.log")))
+        Assert.Equal(folder, Path.GetFullPath(GetSetting(My.Application.Info.Title, "Settings", "Path")))
+    End Sub
+
+End Class
