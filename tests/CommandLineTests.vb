@@ -1,47 +1,61 @@
-''' <summary>J10: the command line, started as a user starts the program.</summary>
+''' <summary>
+''' J10: the command line, started as a user starts the program, each run on a display of its own
+''' with a window manager.
+''' </summary>
 Public Class CommandLineTests
 
-    Private Shared Function Start(ByVal folder As String, ByVal ParamArray args As String()) As Process
-        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FontRenamer.exe") & """ '" & String.Join("' '", args) & "'") With {
-            .WorkingDirectory = folder, .UseShellExecute = False}
-        info.EnvironmentVariables("HOME") = NewFolder()
-        Return Process.Start(info)
-    End Function
+    Private Const ErrorTitle As String = "Command Line Error"
 
-    Private Shared Function Run(ByVal command As String, ByVal args As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo(command, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+    ''' <summary>
+    ''' Runs the program with args in folder and HOME home; when a dialog titled ErrorTitle is
+    ''' expected, presses Enter on it, reports "dialog" and ends the run. Returns the exit code and
+    ''' what was reported.
+    ''' </summary>
+    Private Shared Function RunProgram(ByVal folder As String, ByVal home As String, ByVal expectError As Boolean, ByVal ParamArray args As String()) As Tuple(Of Integer, String)
+        Dim program As String = "mono '" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FontRenamer.exe") & "' '" & String.Join("' '", args) & "'"
+        Dim script As String = "openbox >/dev/null 2>&1 & sleep 1; " & program & " & p=$!; " &
+            If(expectError, "w=$(timeout 60 xdotool search --sync --name '" & ErrorTitle & "' | head -n 1); [ -n ""$w"" ] && echo dialog; xdotool key --window ""$w"" Return; sleep 1; kill $p; ", "") &
+            "wait $p"
+        Dim info As New ProcessStartInfo("timeout", "120 xvfb-run -a bash -c """ & script.Replace("""", "\""") & """") With {
+            .WorkingDirectory = folder, .UseShellExecute = False, .RedirectStandardOutput = True}
+        info.EnvironmentVariables("HOME") = home
+        Using p As Process = Process.Start(info)
             Dim output As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
-            Return output.Trim()
+            Return Tuple.Create(p.ExitCode, output)
         End Using
     End Function
 
     <Fact>
     Public Sub BatchListTakesARelativeOrBackslashFolderAndCloses()
         Dim fonts As String = TestFonts("min.ttf")
-        Dim parent As String = Path.GetDirectoryName(fonts)
         For Each folder As String In {Path.GetFileName(fonts), fonts.Replace("/", "\")}
             File.Delete(Path.Combine(fonts, "FontRenamer.htm"))
-            Using p As Process = Start(parent, "/x", folder)
-                Assert.True(p.WaitForExit(60000), "batch run did not close")
-                Assert.Equal(0, p.ExitCode)
-            End Using
+            Assert.Equal(0, RunProgram(Path.GetDirectoryName(fonts), NewFolder(), False, "/x", folder).Item1)
             Assert.Contains("<TD>min.ttf</TD>", File.ReadAllText(Path.Combine(fonts, "FontRenamer.htm")))
         Next
     End Sub
 
     <Fact>
-    Public Sub AMissingFolderGivesTheCommandLineError()
-        Dim parent As String = NewFolder()
-        Using p As Process = Start(parent, "nosuchfolder")
-            Try
-                Dim window As String = Run("timeout", "60 xdotool search --sync --name ""Command Line Error""")
-                Assert.NotEqual("", window)
-                Run("xdotool", "key --window " & window.Split(CChar(vbLf))(0) & " Return")
-            Finally
-                p.Kill()
-            End Try
-        End Using
+    Public Sub AMissingFolderABadSwitchOrTooManyFoldersGiveTheCommandLineError()
+        Dim fonts As String = TestFonts("min.ttf")
+        Dim name As String = Path.GetFileName(fonts)
+        For Each args As String() In {New String() {"nosuchfolder"}, New String() {"/q", name}, New String() {name, name}}
+            Assert.Contains("dialog", RunProgram(Path.GetDirectoryName(fonts), NewFolder(), True, args).Item2)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SwitchDResetsTheSettings()
+        Dim fonts As String = TestFonts("min.ttf")
+        Dim home As String = NewFolder()
+        Dim settings As String = Path.Combine(home, ".mono/registry/CurrentUser/software/vb and vba program settings/fontrenamer/settings")
+        Directory.CreateDirectory(settings)
+        File.WriteAllText(Path.Combine(settings, "values.xml"), "<values><value name=""FontSize"" type=""string"">12</value></values>")
+        Assert.Equal(0, RunProgram(Path.GetDirectoryName(fonts), home, False, "/d", "/x", Path.GetFileName(fonts)).Item1)
+        Dim values As String = File.ReadAllText(Path.Combine(settings, "values.xml"))
+        Assert.DoesNotContain("FontSize", values)
+        Assert.Contains("""Path""", values)
     End Sub
 
 End Class

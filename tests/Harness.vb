@@ -62,6 +62,7 @@ Friend Module Harness
             If f.Modal AndAlso f.Visible AndAlso Not handled.ContainsKey(f) Then
                 handled.Add(f, Now)
                 Dim text As String = DialogText(f)
+                Console.WriteLine("  dialog: " & text.Replace(vbCrLf, " ").Replace(vbLf, " "))
                 If answers.Count = 0 Then
                     unexpected.Add(text)
                     f.Close()
@@ -261,6 +262,27 @@ Friend Module Harness
         IO.File.WriteAllText(log, "")
         Environment.SetEnvironmentVariable("STUB_LOG", log)
         Return log
+    End Function
+
+    ''' <summary>
+    ''' Reads a file's names with GetNameInfo, as ViewFontNameInfo does for a file of the selected
+    ''' folder: returns the new base name (or the message), the new extension and the information text.
+    ''' </summary>
+    Function NameInfo(ByVal main As MainForm, ByVal file As String) As String()
+        Dim result As String() = Nothing
+        OnUI(Sub()
+                 SetPrivate(main, "mstrOldDir", Path.GetDirectoryName(file).Replace("/", "\") & "\")
+                 SetPrivate(main, "mstrOldBase", Path.GetFileNameWithoutExtension(file))
+                 SetPrivate(main, "mstrOldExt", Path.GetExtension(file))
+                 CallPrivate(main, "GetNameInfo", file.Replace("/", "\"), True)
+                 result = {CStr(GetPrivate(main, "mstrNewBase")), CStr(GetPrivate(main, "mstrNewExt")), CStr(GetPrivate(main, "mstrFontInfo"))}
+             End Sub)
+        Return result
+    End Function
+
+    ''' <summary>The Options settings the program reads, as OptionsForm holds them.</summary>
+    Function Options() As OptionsForm
+        Return FontRenamer.My.MyProject.Forms.OptionsForm
     End Function
 
 End Module

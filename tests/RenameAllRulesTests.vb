@@ -1,0 +1,57 @@
+''' <summary>The rules RenameAll, RenameAllLoop and RenameIt keep.</summary>
+Public Class RenameAllRulesTests
+
+    Private Shared Function FilesOf(ByVal folder As String) As String()
+        Return Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).Where(Function(f) f <> "FontRenamer.log").OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
+    End Function
+
+    Private Shared Sub RenameAll(ByVal folder As String, ByVal menu As String, ParamArray settings As String())
+        Dim main As MainForm = StartMain({"Path", folder}.Concat(settings).ToArray())
+        OnUI(Sub() CType(main.GetType().GetProperty(menu, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(main), ToolStripMenuItem).PerformClick())
+        CloseMain(main)
+    End Sub
+
+    <Fact>
+    Public Sub TakenNamesAreNumberedAndTheSecondPassRenumbers()
+        Dim folder As String = TestFonts("min.ttf")
+        File.Move(Path.Combine(folder, "min.ttf"), Path.Combine(folder, "Test(2).ttf"))
+        File.Copy(Path.Combine(folder, "Test(2).ttf"), Path.Combine(folder, "Test(3).ttf"))
+        File.Copy(Path.Combine(folder, "Test(2).ttf"), Path.Combine(folder, "other.ttf"))
+        RenameAll(folder, "mnuFolderRenameAll", "ValidateOpt", "0")
+        Assert.Equal({"Test(1).ttf", "Test(2).ttf", "Test.ttf"}, FilesOf(folder))
+        Dim log As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.log"))
+        Assert.Contains("Performing limited second pass", log)
+        Assert.Contains("Confirmed:                2      (Duplicate file names:        2)", log)
+    End Sub
+
+    <Fact>
+    Public Sub BadAndUninstallableFontsArePrefixed()
+        Dim folder As String = TestFonts("min.ttf")
+        File.WriteAllBytes(Path.Combine(folder, "zero.ttf"), New Byte() {})
+        RenameAll(folder, "mnuFolderRenameAll")
+        Assert.Equal({"(BAD)zero.ttf", "(INV)Test.ttf"}, FilesOf(folder))
+        RenameAll(folder, "mnuFolderRenameAll")
+        Assert.Equal({"(BAD)zero.ttf", "(INV)Test.ttf"}, FilesOf(folder))
+    End Sub
+
+    <Fact>
+    Public Sub Type1CompanionsFollowTheirPfb()
+        Dim folder As String = TestFonts("min.pfb", "min.pfm", "min.afm")
+        RenameAll(folder, "mnuFolderRenameAll", "ValidateOpt", "0")
+        Assert.Equal({"Test Regular.afm", "Test Regular.pfb", "Test Regular.pfm"}, FilesOf(folder))
+    End Sub
+
+    <Fact>
+    Public Sub MoveAndCopyLandInTheCopyFolder()
+        Dim moved As String = TestFonts("min.ttf")
+        RenameAll(moved, "mnuFolderMoveAll", "ValidateOpt", "0")
+        Assert.Equal({"Test.ttf"}, FilesOf(Path.Combine(moved, "NewFonts")))
+        Assert.Empty(FilesOf(moved))
+        Dim copied As String = TestFonts("min.ttf")
+        RenameAll(copied, "mnuFolderCopyAll", "ValidateOpt", "0", "CopyPath", "Copies")
+        Assert.Equal({"Test.ttf"}, FilesOf(Path.Combine(copied, "Copies")))
+        Assert.Equal({"min.ttf"}, FilesOf(copied))
+        Assert.Contains("Copying/renaming  ", File.ReadAllText(Path.Combine(copied, "FontRenamer.log")))
+    End Sub
+
+End Class
