@@ -20,6 +20,21 @@ Public Class BatchActionTests
     End Sub
 
     <Fact>
+    Public Sub SubfolderActionsReachEverySubfolder()
+        Dim folder As String = NewFolder()
+        For Each font As String In {"min.ttf", "min.otf"}
+            Dim fonts As String = TestFonts(font)
+            Directory.Move(fonts, Path.Combine(folder, Path.GetFileNameWithoutExtension(font) & Path.GetExtension(font).Substring(1)))
+        Next
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        OnUI(Sub() main.mnuSubRenameAll.PerformClick())
+        CloseMain(main)
+        Assert.Equal(New String() {"FontRenamer.log", "Test.ttf"}, FilesOf(Path.Combine(folder, "minttf")))
+        Assert.Equal(New String() {"FontRenamer.log", "Test.otf"}, FilesOf(Path.Combine(folder, "minotf")))
+        Assert.Empty(FilesOf(folder))
+    End Sub
+
+    <Fact>
     Public Sub ValidateFlagsWhatCannotBeInstalledOnce()
         Dim folder As String = TestFonts("min.ttf")
         File.Copy(DejaVu, Path.Combine(folder, "DejaVuSans.ttf"))

@@ -15,6 +15,30 @@ Public Class InfoTests
     End Sub
 
     <Fact>
+    Public Sub HexViewAndTheRelatedFilesOfAPfbAreShown()
+        Dim folder As String = TestFonts("head.ttf", "min.pfb", "min.afm")
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        InfoOf(main, "head.ttf")
+        OnUI(Sub()
+                 main.mnuViewHexData.PerformClick()
+                 Assert.Contains("File information:" & vbCrLf & "File signature (sfnt version)", main.txtFontNameInfo.Text)
+                 Assert.Contains("Font created" & vbTab, main.txtFontNameInfo.Text)
+                 main.mnuViewHexData.PerformClick()
+             End Sub)
+        InfoOf(main, "min.pfb")
+        OnUI(Sub()
+                 Assert.True(main.cmnuTxtAFM.Available)
+                 Assert.False(main.cmnuTxtINF.Available)
+                 main.cmnuTxtAFM.PerformClick()
+                 Assert.Contains("StartFontMetrics 2.0", main.txtFontNameInfo.Text)
+                 main.cmnuTxtSelectAll.PerformClick()
+                 Assert.StartsWith("Old font file name:", main.txtFontNameInfo.SelectedText)
+                 Assert.Contains("EndFontMetrics", main.txtFontNameInfo.SelectedText)
+             End Sub)
+        CloseMain(main)
+    End Sub
+
+    <Fact>
     Public Sub HeadersKeepTheirLastCommentAndTurnLfCrIntoOneLineBreak()
         Dim folder As String = TestFonts("min.eps", "lfcr.pfb")
         Dim main As MainForm = StartMain("Path", folder, "Pattern", "*.pfb;*.eps", "ValidateOpt", "0")

@@ -18,6 +18,20 @@ Public Class RenameTests
     End Sub
 
     <Fact>
+    Public Sub RenameToTheSelectedText()
+        Dim folder As String = TestFonts("min.ttf")
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        InfoOf(main, "min.ttf")
+        OnUI(Sub()
+                 main.txtFontNameInfo.SelectionStart = main.txtFontNameInfo.Text.IndexOf("font file")
+                 main.txtFontNameInfo.SelectionLength = "font file".Length
+                 Answering(Sub() main.cmnuTxtRenameToSel.PerformClick(), "btnYes")
+             End Sub)
+        CloseMain(main)
+        Assert.Equal(New String() {"font file.ttf"}, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))
+    End Sub
+
+    <Fact>
     Public Sub Type1CompanionsFollowAndCancelAllStops()
         Dim folder As String = TestFonts("min.pfb", "min.pfm", "min.afm", "min.ttf")
         Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
