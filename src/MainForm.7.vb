@@ -61,9 +61,9 @@ Partial Friend NotInheritable Class MainForm
 			' specified in Options dialog
 			If OptionsForm.gchkFMPassDirOpt = CheckState.Checked Then
 				' Both paths are quoted so that paths with spaces reach the program as single
-				' arguments. The folder goes as a full path of this system.
+				' arguments. The folder goes with this system's separator.
 				strT = """" & strT & """ """ & _
-				  Path.GetFullPath(MakePath(tvDirs.SelectedNode.FullPath, "")) & """"
+				  tvDirs.SelectedNode.FullPath.Replace("\"c, Path.DirectorySeparatorChar) & """"
 			Else
 				strT = """" & strT & """"
 			End If

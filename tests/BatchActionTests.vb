@@ -3,10 +3,6 @@ Public Class BatchActionTests
 
     Private Const DejaVu As String = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"
 
-    Private Shared Function FilesOf(ByVal folder As String) As String()
-        Return Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
-    End Function
-
     <Fact>
     Public Sub RenameAllNumbersDuplicatesConfirmsThemAndLogs()
         Dim folder As String = TestFonts("min.ttf", "head.ttf", "min.otf")

@@ -190,6 +190,11 @@ Friend Module Harness
         f.Close()
     End Sub
 
+    ''' <summary>The names of the files in a folder, in ordinal order.</summary>
+    Function FilesOf(ByVal folder As String) As String()
+        Return Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
+    End Function
+
     ''' <summary>A new empty folder for one test.</summary>
     Function NewFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "frtest", Guid.NewGuid().ToString("N"))

@@ -1,8 +1,8 @@
 ''' <summary>The rules RenameAll, RenameAllLoop and RenameIt keep.</summary>
 Public Class RenameAllRulesTests
 
-    Private Shared Function FilesOf(ByVal folder As String) As String()
-        Return Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).Where(Function(f) f <> "FontRenamer.log").OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
+    Private Shared Function FontsOf(ByVal folder As String) As String()
+        Return FilesOf(folder).Where(Function(f) f <> "FontRenamer.log").ToArray()
     End Function
 
     Private Shared Sub RenameAll(ByVal folder As String, ByVal menu As String, ParamArray settings As String())
@@ -18,7 +18,7 @@ Public Class RenameAllRulesTests
         File.Copy(Path.Combine(folder, "Test(2).ttf"), Path.Combine(folder, "Test(3).ttf"))
         File.Copy(Path.Combine(folder, "Test(2).ttf"), Path.Combine(folder, "other.ttf"))
         RenameAll(folder, "mnuFolderRenameAll", "ValidateOpt", "0")
-        Assert.Equal({"Test(1).ttf", "Test(2).ttf", "Test.ttf"}, FilesOf(folder))
+        Assert.Equal({"Test(1).ttf", "Test(2).ttf", "Test.ttf"}, FontsOf(folder))
         Dim log As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.log"))
         Assert.Contains("Performing limited second pass", log)
         Assert.Contains("Confirmed:                2      (Duplicate file names:        2)", log)
@@ -29,28 +29,28 @@ Public Class RenameAllRulesTests
         Dim folder As String = TestFonts("min.ttf")
         File.WriteAllBytes(Path.Combine(folder, "zero.ttf"), New Byte() {})
         RenameAll(folder, "mnuFolderRenameAll")
-        Assert.Equal({"(BAD)zero.ttf", "(INV)Test.ttf"}, FilesOf(folder))
+        Assert.Equal({"(BAD)zero.ttf", "(INV)Test.ttf"}, FontsOf(folder))
         RenameAll(folder, "mnuFolderRenameAll")
-        Assert.Equal({"(BAD)zero.ttf", "(INV)Test.ttf"}, FilesOf(folder))
+        Assert.Equal({"(BAD)zero.ttf", "(INV)Test.ttf"}, FontsOf(folder))
     End Sub
 
     <Fact>
     Public Sub Type1CompanionsFollowTheirPfb()
         Dim folder As String = TestFonts("min.pfb", "min.pfm", "min.afm")
         RenameAll(folder, "mnuFolderRenameAll", "ValidateOpt", "0")
-        Assert.Equal({"Test Regular.afm", "Test Regular.pfb", "Test Regular.pfm"}, FilesOf(folder))
+        Assert.Equal({"Test Regular.afm", "Test Regular.pfb", "Test Regular.pfm"}, FontsOf(folder))
     End Sub
 
     <Fact>
     Public Sub MoveAndCopyLandInTheCopyFolder()
         Dim moved As String = TestFonts("min.ttf")
         RenameAll(moved, "mnuFolderMoveAll", "ValidateOpt", "0")
-        Assert.Equal({"Test.ttf"}, FilesOf(Path.Combine(moved, "NewFonts")))
-        Assert.Empty(FilesOf(moved))
+        Assert.Equal({"Test.ttf"}, FontsOf(Path.Combine(moved, "NewFonts")))
+        Assert.Empty(FontsOf(moved))
         Dim copied As String = TestFonts("min.ttf")
         RenameAll(copied, "mnuFolderCopyAll", "ValidateOpt", "0", "CopyPath", "Copies")
-        Assert.Equal({"Test.ttf"}, FilesOf(Path.Combine(copied, "Copies")))
-        Assert.Equal({"min.ttf"}, FilesOf(copied))
+        Assert.Equal({"Test.ttf"}, FontsOf(Path.Combine(copied, "Copies")))
+        Assert.Equal({"min.ttf"}, FontsOf(copied))
         Assert.Contains("Copying/renaming  ", File.ReadAllText(Path.Combine(copied, "FontRenamer.log")))
     End Sub
 

@@ -14,7 +14,7 @@ Public Class RenameTests
                  Assert.Contains("'x.ttf'", said.Single())
              End Sub)
         CloseMain(main)
-        Assert.Equal(New String() {"DejaVu Sans.ttf"}, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))
+        Assert.Equal(New String() {"DejaVu Sans.ttf"}, FilesOf(folder))
     End Sub
 
     <Fact>
@@ -28,7 +28,7 @@ Public Class RenameTests
                  Answering(Sub() main.cmnuTxtRenameToSel.PerformClick(), "btnYes")
              End Sub)
         CloseMain(main)
-        Assert.Equal(New String() {"font file.ttf"}, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))
+        Assert.Equal(New String() {"font file.ttf"}, FilesOf(folder))
     End Sub
 
     <Fact>
@@ -41,7 +41,7 @@ Public Class RenameTests
              End Sub)
         CloseMain(main)
         Assert.Equal(New String() {"Test Regular.pfb", "Test Regular.pfm", "min.afm", "min.ttf"},
-                     Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal))
+                     FilesOf(folder))
     End Sub
 
 End Class

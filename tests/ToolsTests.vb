@@ -18,7 +18,7 @@ Public Class ToolsTests
             If File.Exists(marker) Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.Equal(folder & "/", File.ReadAllText(marker))
+        Assert.Equal(folder, File.ReadAllText(marker))
     End Sub
 
 End Class
