@@ -35,4 +35,22 @@ Public Class BrowseTests
         CloseMain(main)
     End Sub
 
+    <Fact>
+    Public Sub ADroppedFileOpensItsFolderAndCollapseAllGoesBackToTheRoot()
+        Dim folder As String = TestFonts("min.ttf")
+        Directory.CreateDirectory(Path.Combine(folder, "sub"))
+        Dim main As MainForm = StartMain("Path", NewFolder(), "ExpandSelect", "True")
+        OnUI(Sub()
+                 Dim data As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(folder, "min.ttf")})
+                 CallPrivate(main, "tvDirs_DragDrop", main.tvDirs, New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+                 Assert.Equal(Path.GetFileName(folder), main.tvDirs.SelectedNode.Text)
+                 Assert.Equal(New String() {"min.ttf"}, main.lstFiles.Items.Cast(Of String))
+                 Assert.True(main.tvDirs.SelectedNode.IsExpanded)
+                 main.cmnuDirCollapseAll.PerformClick()
+                 Assert.Same(main.tvDirs.Nodes(0), main.tvDirs.SelectedNode)
+                 Assert.False(main.tvDirs.Nodes(0).IsExpanded)
+             End Sub)
+        CloseMain(main)
+    End Sub
+
 End Class

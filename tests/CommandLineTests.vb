@@ -37,6 +37,15 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
+    Public Sub BatchRenameMoveCopyAndValidateDoTheirJob()
+        For Each job As String() In {New String() {"/r", "(INV)Test.ttf"}, New String() {"/m", "NewFonts/(INV)Test.ttf"}, New String() {"/c", "NewFonts/(INV)Test.ttf"}, New String() {"/v", "(INV)min.ttf"}}
+            Dim fonts As String = TestFonts("min.ttf")
+            Assert.Equal(0, RunProgram(Path.GetDirectoryName(fonts), NewFolder(), False, job(0), Path.GetFileName(fonts)).Item1)
+            Assert.True(File.Exists(Path.Combine(fonts, job(1))), job(0) & " made no " & job(1))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub AMissingFolderABadSwitchOrTooManyFoldersGiveTheCommandLineError()
         Dim fonts As String = TestFonts("min.ttf")
         Dim name As String = Path.GetFileName(fonts)

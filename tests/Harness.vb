@@ -68,7 +68,12 @@ Friend Module Harness
                     f.Close()
                 Else
                     said.Add(text)
-                    answers.Dequeue()(f)
+                    Try
+                        answers.Dequeue()(f)
+                    Catch ex As Exception
+                        unexpected.Add("answer failed: " & ex.ToString())
+                        f.Close()
+                    End Try
                 End If
                 Exit For
             End If

@@ -27,4 +27,23 @@ Public Class OptionsTests
         CloseMain(main)
     End Sub
 
+    <Fact>
+    Public Sub DefaultsResetTheShownTab()
+        Dim main As MainForm = StartMain("Path", NewFolder(), "Pattern", "*.fon", "CopyPath", "Elsewhere")
+        OnUI(Sub()
+                 Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               Dim options As OptionsForm = Assert.IsType(Of OptionsForm)(f)
+                               options.tabOptions.SelectedIndex = 0
+                               Press(f, "btnDefaults")
+                               options.tabOptions.SelectedIndex = 1
+                               Press(f, "btnDefaults")
+                               Press(f, "btnOK")
+                           End Sub)
+                 Assert.Equal("*.ttf;*.ttc;*.otf;*.pfb", GetSetting(My.Application.Info.Title, "Settings", "Pattern"))
+                 Assert.Equal("NewFonts", GetSetting(My.Application.Info.Title, "Settings", "CopyPath"))
+             End Sub)
+        CloseMain(main)
+    End Sub
+
 End Class
