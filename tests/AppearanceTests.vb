@@ -24,4 +24,21 @@ Public Class AppearanceTests
         CloseMain(main)
     End Sub
 
+    <Fact>
+    Public Sub TheUnicodeFontSwitchesOnlyWhenInstalledAndBack()
+        Dim main As MainForm = StartMain("Path", NewFolder(), "Unicode", "No Such Font")
+        OnUI(Sub()
+                 Dim said As List(Of String) = Answering(Sub() main.mnuViewTextFontUnicode.PerformClick(), "OK")
+                 Assert.Contains("is not installed on your system", said.Single())
+                 Options().gstrUnicode = "DejaVu Sans"
+                 main.mnuViewTextFontUnicode.PerformClick()
+                 Assert.Equal("DejaVu Sans", main.lstFiles.Font.Name)
+                 Assert.True(main.tbtnUnicode.Checked)
+                 main.mnuViewTextFontUnicode.PerformClick()
+                 Assert.False(main.tbtnUnicode.Checked)
+                 Assert.Equal(8.0F, main.lstFiles.Font.Size)
+             End Sub)
+        CloseMain(main)
+    End Sub
+
 End Class

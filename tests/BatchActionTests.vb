@@ -16,6 +16,28 @@ Public Class BatchActionTests
     End Sub
 
     <Fact>
+    Public Sub StopOnTheStatusWindowEndsRenameAllPartWay()
+        Dim folder As String = TestFonts("min.ttf")
+        For i As Integer = 1 To 300
+            File.Copy(Path.Combine(folder, "min.ttf"), Path.Combine(folder, "f" & i & ".ttf"))
+        Next
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        OnUI(Sub()
+                 Dim status As StatusForm = FontRenamer.My.MyProject.Forms.StatusForm
+                 Dim stopper As New System.Windows.Forms.Timer With {.Interval = 10}
+                 AddHandler stopper.Tick, Sub()
+                                              If status.Visible AndAlso status.btnStop.Enabled Then status.btnStop.PerformClick()
+                                          End Sub
+                 stopper.Start()
+                 main.mnuFolderRenameAll.PerformClick()
+                 stopper.Dispose()
+             End Sub)
+        CloseMain(main)
+        Assert.Contains("*** Interrupted by user ***", File.ReadAllText(Path.Combine(folder, "FontRenamer.log")))
+        Assert.Contains(FilesOf(folder), Function(f) f.StartsWith("f"))
+    End Sub
+
+    <Fact>
     Public Sub SubfolderActionsReachEverySubfolder()
         Dim folder As String = NewFolder()
         For Each font As String In {"min.ttf", "min.otf"}
