@@ -1426,8 +1426,9 @@ CheckExtension:
                     strNewBaseSource = "See PFB file"
 
                 Case 5
-                    ' .eps/.ai/.epsf/.epsi: use the %%Title comment.
-                    intTempLen = 3000
+                    ' .eps/.ai/.epsf/.epsi: use the %%Title comment. A file shorter than the 3000
+                    ' characters read stops the scan below at its last index.
+                    intTempLen = Math.Min(3000, strTempName.Length - 1)
 
                     ' Limit the header to the comment section.
                     ii = strTempName.IndexOf("%%EndComments")

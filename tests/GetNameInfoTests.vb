@@ -22,12 +22,13 @@ Public Class GetNameInfoTests
 
     <Fact>
     Public Sub Type1FilesAreNamedByFullNameOrFontName()
-        Dim folder As String = TestFonts("min.pfb", "min.pfa", "min.pfm", "min.afm")
+        Dim folder As String = TestFonts("min.pfb", "min.pfa", "min.pfm", "min.afm", "one.inf")
         Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
         Dim full As String() = NameInfo(main, Path.Combine(folder, "min.pfb"))
         Dim pfa As String() = NameInfo(main, Path.Combine(folder, "min.pfa"))
         Dim pfm As String() = NameInfo(main, Path.Combine(folder, "min.pfm"))
         Dim afm As String() = NameInfo(main, Path.Combine(folder, "min.afm"))
+        Dim inf As String() = NameInfo(main, Path.Combine(folder, "one.inf"))
         OnUI(Sub() Options().gblnFontNameOpt = True)
         Dim fontName As String() = NameInfo(main, Path.Combine(folder, "min.pfb"))
         CloseMain(main)
@@ -40,6 +41,7 @@ Public Class GetNameInfoTests
         Assert.Contains("PS (Font) Name (STRING): " & vbTab & "Test-Regular", pfm(2))
         Assert.Equal({"See PFB file", ".afm"}, afm.Take(2))
         Assert.Contains("FontName Test", afm(2))
+        Assert.Equal({"See PFB file", ".inf"}, inf.Take(2))
     End Sub
 
     <Fact>
@@ -59,6 +61,21 @@ Public Class GetNameInfoTests
         Assert.Equal("Test Family", neFamily(0))
         Assert.Contains(Source & "Font family name", neFamily(2))
         Assert.Equal("Pixel Sans", peFamily(0))
+    End Sub
+
+    <Fact>
+    Public Sub PostScriptFilesAreNamedByTheirTitle()
+        Dim folder As String = TestFonts("min.eps", "noend.eps")
+        File.Copy(Path.Combine(folder, "min.eps"), Path.Combine(folder, "art.ai"))
+        Dim main As MainForm = StartMain("Path", folder)
+        Dim eps As String() = NameInfo(main, Path.Combine(folder, "min.eps"))
+        Dim ai As String() = NameInfo(main, Path.Combine(folder, "art.ai"))
+        Dim noEnd As String() = NameInfo(main, Path.Combine(folder, "noend.eps"))
+        CloseMain(main)
+        Assert.Equal({"MyTitle", ".eps"}, eps.Take(2))
+        Assert.Contains("New file name source:" & vbTab & "%%Title", eps(2))
+        Assert.Equal({"MyTitle", ".ai"}, ai.Take(2))
+        Assert.Equal({"MyTitle", ".eps"}, noEnd.Take(2))
     End Sub
 
     <Fact>
