@@ -1,18 +1,18 @@
 ''' <summary>J6 rename all, J7 validate and J8 list, on the selected folder.</summary>
 Public Class BatchActionTests
 
-    Private Const DejaVu As String = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"
-
     <Fact>
     Public Sub RenameAllNumbersDuplicatesConfirmsThemAndLogs()
         Dim folder As String = TestFonts("min.ttf", "head.ttf", "min.otf")
+        File.Copy(Path.Combine(folder, "min.ttf"), Path.Combine(folder, "copy.ttf"))
         Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
         OnUI(Sub() main.mnuFolderRenameAll.PerformClick())
         CloseMain(main)
-        Assert.Equal(New String() {"FontRenamer.log", "Test(1).ttf", "Test.otf", "Test.ttf"}, FilesOf(folder))
+        Assert.Equal(New String() {"FontRenamer.log", "Test(1).ttf", "Test(2).ttf", "Test.otf", "Test.ttf"}, FilesOf(folder))
         Dim log As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.log"))
         Assert.Contains("Performing limited second pass", log)
         Assert.Contains("Confirming        " & folder.Replace("/", "\") & "\Test(1).ttf", log)
+        Assert.Contains("Confirmed:                2      (Duplicate file names:        2)", log)
     End Sub
 
     <Fact>

@@ -8,6 +8,9 @@ Imports System.Threading
 ''' </summary>
 Friend Module Harness
 
+    ''' <summary>A real font, from Debian's fonts-dejavu-core.</summary>
+    Friend Const DejaVu As String = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"
+
     Private pump As Control
     Private uiThread As Thread
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic

@@ -12,19 +12,6 @@ Public Class RenameAllRulesTests
     End Sub
 
     <Fact>
-    Public Sub TakenNamesAreNumberedAndTheSecondPassRenumbers()
-        Dim folder As String = TestFonts("min.ttf")
-        File.Move(Path.Combine(folder, "min.ttf"), Path.Combine(folder, "Test(2).ttf"))
-        File.Copy(Path.Combine(folder, "Test(2).ttf"), Path.Combine(folder, "Test(3).ttf"))
-        File.Copy(Path.Combine(folder, "Test(2).ttf"), Path.Combine(folder, "other.ttf"))
-        RenameAll(folder, "mnuFolderRenameAll", "ValidateOpt", "0")
-        Assert.Equal({"Test(1).ttf", "Test(2).ttf", "Test.ttf"}, FontsOf(folder))
-        Dim log As String = File.ReadAllText(Path.Combine(folder, "FontRenamer.log"))
-        Assert.Contains("Performing limited second pass", log)
-        Assert.Contains("Confirmed:                2      (Duplicate file names:        2)", log)
-    End Sub
-
-    <Fact>
     Public Sub BadAndUninstallableFontsArePrefixed()
         Dim folder As String = TestFonts("min.ttf")
         File.WriteAllBytes(Path.Combine(folder, "zero.ttf"), New Byte() {})

@@ -1,8 +1,6 @@
 ''' <summary>J4: renaming the selected file after RenameForm's confirmation.</summary>
 Public Class RenameTests
 
-    Private Const DejaVu As String = "/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf"
-
     <Fact>
     Public Sub SelectedFileTakesItsInternalNameAfterConfirmation()
         Dim folder As String = NewFolder()
