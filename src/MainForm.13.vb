@@ -603,6 +603,7 @@ Partial Friend NotInheritable Class MainForm
                             Case Else
                                 ' invalid argument
                                 MsgBox("The switch ""/" & strVal & """ specified on the Font Renamer command line is invalid.", MsgBoxStyle.Exclamation, Application.ProductName & " Command Line Error")
+                                mblnDirPassed = False
                                 Exit Sub
                         End Select
                     Else
@@ -643,6 +644,7 @@ Partial Friend NotInheritable Class MainForm
             ElseIf Not My.Computer.FileSystem.DirectoryExists(strCmd) Then
                 ' folder does not exist
                 mblnDirPassed = False
+                mstrBatchCmd = ""
                 MsgBox("The folder """ & strDir & """ specified on the Font Renamer command line is invalid.", MsgBoxStyle.Critical, Application.ProductName & " Command Line Error")
             Else
                 ' pass folder
@@ -661,8 +663,10 @@ Partial Friend NotInheritable Class MainForm
                 ' some other error
                 MsgBox("The arguments specified on the Font Renamer command line are invalid.", MsgBoxStyle.Critical, Application.ProductName & " Command Line Error")
             End If
-            ' Any exception while parsing clears mblnDirPassed, so no folder counts as passed.
+            ' Any exception while parsing clears mblnDirPassed and mstrBatchCmd, so no folder counts
+            ' as passed and no batch runs.
             mblnDirPassed = False
+            mstrBatchCmd = ""
         End Try
 
     End Sub

@@ -45,22 +45,32 @@ Public Class CommandLineTests
         Next
     End Sub
 
+    ''' <summary>A new HOME's settings folder, holding the given saved values.</summary>
+    Private Shared Function SettingsIn(ByVal home As String, ByVal values As String) As String
+        Dim settings As String = Path.Combine(home, ".mono/registry/CurrentUser/software/vb and vba program settings/fontrenamer/settings")
+        Directory.CreateDirectory(settings)
+        File.WriteAllText(Path.Combine(settings, "values.xml"), "<values>" & values & "</values>")
+        Return settings
+    End Function
+
     <Fact>
     Public Sub AMissingFolderABadSwitchOrTooManyFoldersGiveTheCommandLineError()
         Dim fonts As String = TestFonts("min.ttf")
         Dim name As String = Path.GetFileName(fonts)
-        For Each args As String() In {New String() {"nosuchfolder"}, New String() {"/q", name}, New String() {name, name}}
-            Assert.Contains("dialog", RunProgram(Path.GetDirectoryName(fonts), NewFolder(), True, args).Item2)
+        For Each args As String() In {New String() {"/r", "nosuchfolder"}, New String() {"/q", name}, New String() {name, name}}
+            Dim home As String = NewFolder()
+            SettingsIn(home, "<value name=""Path"" type=""string"">" & fonts & "</value>")
+            Assert.Contains("dialog", RunProgram(Path.GetDirectoryName(fonts), home, True, args).Item2)
         Next
+        ' A batch switch with a missing folder runs no batch, on the remembered folder or anywhere.
+        Assert.Equal(New String() {"min.ttf"}, FilesOf(fonts))
     End Sub
 
     <Fact>
     Public Sub SwitchDResetsTheSettings()
         Dim fonts As String = TestFonts("min.ttf")
         Dim home As String = NewFolder()
-        Dim settings As String = Path.Combine(home, ".mono/registry/CurrentUser/software/vb and vba program settings/fontrenamer/settings")
-        Directory.CreateDirectory(settings)
-        File.WriteAllText(Path.Combine(settings, "values.xml"), "<values><value name=""FontSize"" type=""string"">12</value></values>")
+        Dim settings As String = SettingsIn(home, "<value name=""FontSize"" type=""string"">12</value>")
         Assert.Equal(0, RunProgram(Path.GetDirectoryName(fonts), home, False, "/d", "/x", Path.GetFileName(fonts)).Item1)
         Dim values As String = File.ReadAllText(Path.Combine(settings, "values.xml"))
         Assert.DoesNotContain("FontSize", values)
