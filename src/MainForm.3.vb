@@ -95,8 +95,8 @@ Partial Friend NotInheritable Class MainForm
             ResetFMNames()
 
             ' Any value without a colon counts as relative, for example "Fonts". "C:\Fonts" is
-            ' absolute.
-            If OptionsForm.gstrCopyPath.IndexOf(":") < 0 Then
+            ' absolute, and so is "/srv/fonts" where the system's separator is "/".
+            If OptionsForm.gstrCopyPath.IndexOf(":") < 0 AndAlso Not (OptionsForm.gstrCopyPath.StartsWith("/") AndAlso IO.Path.DirectorySeparatorChar = "/"c) Then
                 ' relative path
                 mblnRelPath = True
             Else

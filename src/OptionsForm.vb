@@ -239,8 +239,9 @@ Friend NotInheritable Class OptionsForm
         Try
             ' Check to ensure move and copy path is valid
             ' Is it a subfolder of the selected path?
-            ' Drive is always present for top level folders, or folder must start with '\'
-            If txtCopyPath.Text.IndexOf(":") >= 0 Then
+            ' Drive is always present for top level folders, or folder must start with '\'; a
+            ' path rooted on a system whose separator is "/" is a full path too
+            If txtCopyPath.Text.IndexOf(":") >= 0 OrElse (txtCopyPath.Text.StartsWith("/") AndAlso Path.DirectorySeparatorChar = "/"c) Then
                 ' Throws for a malformed path or unknown drive, and the Catch below then falls
                 ' back to the default folder.
                 Dim dr As DriveInfo = My.Computer.FileSystem.GetDriveInfo(txtCopyPath.Text)
@@ -432,9 +433,7 @@ Friend NotInheritable Class OptionsForm
     ''' <summary>
     ''' Loads every field from the per-user store under the application title, section "Settings". A
     ''' Boolean reads True only for the exact string "True"; anything else gives False. CheckState
-    ''' and Short values pass through CInt or CShort, so a stored non-numeric value throws here. Key
-    ''' names are not case-sensitive, so the "NoCOnfirmOpt" read finds the "NoConfirmOpt" value
-    ''' written on close.
+    ''' and Short values pass through CInt or CShort, so a stored non-numeric value throws here.
     ''' </summary>
     Friend Sub GetSettingsFromReg()
         ' This default equals what SaveOptionControls builds with only TrueType, OpenType and Type
@@ -479,7 +478,7 @@ Friend NotInheritable Class OptionsForm
         ' If automatically ask to delete log file at close
         gchkLogDelOpt = CType(CInt(GetSetting(My.Application.Info.Title, "Settings", "LogDelOpt", CStr(CheckState.Unchecked))), CheckState)
         ' If automatically confirm deletions
-        gchkNoConfirmOpt = CType(CInt(GetSetting(My.Application.Info.Title, "Settings", "NoCOnfirmOpt", CStr(CheckState.Unchecked))), CheckState)
+        gchkNoConfirmOpt = CType(CInt(GetSetting(My.Application.Info.Title, "Settings", "NoConfirmOpt", CStr(CheckState.Unchecked))), CheckState)
         ' If automatically send deleted files to Recycle Bin
         gchkBinOpt = CType(CInt(GetSetting(My.Application.Info.Title, "Settings", "RecycleBinOpt", CStr(CheckState.Checked))), CheckState)
         ' If automatically show most recently processed folders

@@ -46,4 +46,48 @@ Public Class OptionsTests
         CloseMain(main)
     End Sub
 
+    <Fact>
+    Public Sub NoConfirmIsReadBackAndDeletesWithoutAsking()
+        Dim folder As String = TestFonts("min.ttf", "min.otf")
+        Dim main As MainForm = StartMain("Path", folder, "RecycleBinOpt", "0", "NoConfirmOpt", "1")
+        OnUI(Sub()
+                 Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               Assert.True(CType(f, OptionsForm).chkNoConfirm.Checked)
+                               Press(f, "btnCancel")
+                           End Sub)
+                 main.lstFiles.SelectedItem = "min.otf"
+                 Click(main, "mnuFileDelete_Click")
+             End Sub)
+        CloseMain(main)
+        Assert.Equal(New String() {"min.ttf"}, FilesOf(folder))
+    End Sub
+
+    <Fact>
+    Public Sub AFullCopyPathIsAbsoluteAndCreatedOnRequest()
+        Dim folder As String = TestFonts("min.ttf")
+        Dim target As String = NewFolder()
+        Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
+        OnUI(Sub()
+                 Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               CType(f, OptionsForm).txtCopyPath.Text = target
+                               Press(f, "btnOK")
+                           End Sub)
+                 Assert.Equal("Path: " & target, main.stsSub.Text)
+                 main.mnuFolderCopyAll.PerformClick()
+                 Dim said As List(Of String) = Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               CType(f, OptionsForm).txtCopyPath.Text = Path.Combine(target, "new")
+                               ' Pressed after this answer returns, so that the question it asks is answered too.
+                               f.BeginInvoke(Sub() Press(f, "btnOK"))
+                           End Sub, "Yes")
+                 Assert.Contains("does not exist. Want to create it?", said(1))
+             End Sub)
+        CloseMain(main)
+        Assert.Equal(New String() {"FontRenamer.log", "min.ttf"}, FilesOf(folder))
+        Assert.Equal(New String() {"Test.ttf"}, FilesOf(target))
+        Assert.True(Directory.Exists(Path.Combine(target, "new")))
+    End Sub
+
 End Class
