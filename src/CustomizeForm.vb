@@ -15,7 +15,9 @@ Friend NotInheritable Class CustomizeForm
         For i = 0 To tbaActual.GetUpperBound(0)
             item = tbaActual(i).Text
             If item = "" Then item = tbaActual(i).Name
-            If tbaActual(i).Visible = False Then
+            ' Available is the item's own setting; Visible reads False for every item while the
+            ' toolbar itself is hidden.
+            If tbaActual(i).Available = False Then
                 lstInv.Items.Add(item)
             Else
                 lstVis.Items.Add(item)
@@ -160,6 +162,7 @@ Friend NotInheritable Class CustomizeForm
         Dim itemVis As Integer
         Dim item As String
         Dim j As Integer
+        Dim k As Integer
         Dim sti As ToolStripItem
 
         itemVis = lstVis.SelectedIndex
@@ -171,16 +174,19 @@ Friend NotInheritable Class CustomizeForm
         End If
 
         item = lstVis.Items(itemVis).ToString
+        ' The button swaps places with the one that the current list shows next to it, which
+        ' may lie past hidden buttons in tbaActual.
+        k = Array.FindIndex(tbaActual, Function(b) b.Text = lstVis.Items(itemVis - 1).ToString OrElse b.Name = lstVis.Items(itemVis - 1).ToString)
         For j = 0 To tbaActual.GetUpperBound(0)
             If tbaActual(j).Text = item Then
                 sti = tbaActual(j)
-                tbaActual(j) = tbaActual(j - 1)
-                tbaActual(j - 1) = sti
+                tbaActual(j) = tbaActual(k)
+                tbaActual(k) = sti
                 Exit For
             ElseIf tbaActual(j).Name = item Then
                 sti = tbaActual(j)
-                tbaActual(j) = tbaActual(j - 1)
-                tbaActual(j - 1) = sti
+                tbaActual(j) = tbaActual(k)
+                tbaActual(k) = sti
                 Exit For
             End If
         Next j
@@ -202,6 +208,7 @@ Friend NotInheritable Class CustomizeForm
         Dim itemVis As Integer
         Dim item As String
         Dim j As Integer
+        Dim k As Integer
         Dim sti As ToolStripItem
 
         itemVis = lstVis.SelectedIndex
@@ -214,16 +221,19 @@ Friend NotInheritable Class CustomizeForm
         End If
 
         item = lstVis.Items(itemVis).ToString
+        ' The button swaps places with the one that the current list shows next to it, which
+        ' may lie past hidden buttons in tbaActual.
+        k = Array.FindIndex(tbaActual, Function(b) b.Text = lstVis.Items(itemVis + 1).ToString OrElse b.Name = lstVis.Items(itemVis + 1).ToString)
         For j = 0 To tbaActual.GetUpperBound(0)
             If tbaActual(j).Text = item Then
                 sti = tbaActual(j)
-                tbaActual(j) = tbaActual(j + 1)
-                tbaActual(j + 1) = sti
+                tbaActual(j) = tbaActual(k)
+                tbaActual(k) = sti
                 Exit For
             ElseIf tbaActual(j).Name = item Then
                 sti = tbaActual(j)
-                tbaActual(j) = tbaActual(j + 1)
-                tbaActual(j + 1) = sti
+                tbaActual(j) = tbaActual(k)
+                tbaActual(k) = sti
                 Exit For
             End If
         Next j

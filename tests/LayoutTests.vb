@@ -31,4 +31,27 @@ Public Class LayoutTests
         CloseMain(main)
     End Sub
 
+    <Fact>
+    Public Sub MoveUpPassesAHiddenButtonWhileTheToolbarIsHidden()
+        Dim main As MainForm = StartMain("Path", NewFolder())
+        OnUI(Sub()
+                 main.mnuViewTBHide.PerformClick()
+                 Answering(Sub() Click(main, "mnuViewTBCustomize_Click"),
+                           Sub(f As Form)
+                               Dim customize As CustomizeForm = Assert.IsType(Of CustomizeForm)(f)
+                               customize.lstVis.SelectedItem = "List All"
+                               Press(f, "btnRemove")
+                               customize.lstVis.SelectedItem = "Validate All"
+                               Press(f, "btnUp")
+                               Press(f, "btnOK")
+                           End Sub)
+             End Sub)
+        Dim layout As String = GetSetting(My.Application.Info.Title, "Settings", "ToolbarLayout")
+        CloseMain(main)
+        main = StartMain("ToolbarLayout", layout)
+        OnUI(Sub() Assert.Equal(New String() {"Rename All", "Move and Rename All", "Validate All", "Copy and Rename All"},
+                                main.tbaToolbar.Items.Cast(Of ToolStripItem).Where(Function(b) b.Available).Take(4).Select(Function(b) b.Text)))
+        CloseMain(main)
+    End Sub
+
 End Class
