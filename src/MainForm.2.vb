@@ -30,6 +30,9 @@ Partial Friend NotInheritable Class MainForm
 
 	Public Sub New()
 		InitializeComponent()
+		' Mono's TextBox carries a ContextMenu of its own, which it shows in place of the info
+		' panel's ContextMenuStrip.
+		txtFontNameInfo.ContextMenu = Nothing
 	End Sub
 
 	<System.Diagnostics.DebuggerNonUserCode()> _

@@ -505,12 +505,15 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub tvDirs_DrawNode(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawTreeNodeEventArgs) _
                                 Handles tvDirs.DrawNode
-        ' Every node draws itself but the Unix root, whose text is empty so that the folder paths
-        ' start with a single separator; it is shown as "/".
-        e.DrawDefault = e.Node.Level > 0 OrElse e.Node.Text <> ""
-        If Not e.DrawDefault Then
-            TextRenderer.DrawText(e.Graphics, "/", tvDirs.Font, e.Bounds.Location, tvDirs.ForeColor)
-        End If
+        ' Each label is drawn here, the selected one in the highlight colours and the others in the
+        ' tree's own, over the node's bounds too, which Mono fills white. The Unix root's text is
+        ' empty so that the folder paths start with a single separator; it is shown as "/".
+        Dim blnSelected As Boolean = (e.State And TreeNodeStates.Selected) <> 0
+        Using brsBack As New SolidBrush(If(blnSelected, SystemColors.Highlight, tvDirs.BackColor))
+            e.Graphics.FillRectangle(brsBack, Rectangle.Union(e.Bounds, e.Node.Bounds))
+        End Using
+        TextRenderer.DrawText(e.Graphics, If(e.Node.Level = 0 AndAlso e.Node.Text = "", "/", e.Node.Text), tvDirs.Font, e.Bounds, _
+            If(blnSelected, SystemColors.HighlightText, tvDirs.ForeColor))
     End Sub
 
     Private Sub tvDirs_BeforeExpand(sender As Object, e As System.Windows.Forms.TreeViewCancelEventArgs) _

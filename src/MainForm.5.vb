@@ -429,8 +429,9 @@ Partial Friend Class MainForm
 
             Dim fileNames() As String = {""}
 
+            ' The path is handed on with this system's separator, as another program reads it.
             fileNames(0) = MakePath(tvDirs.SelectedNode.FullPath, _
-                 lstFiles.Items(indexOfItem).ToString)
+                 lstFiles.Items(indexOfItem).ToString).Replace("\"c, Path.DirectorySeparatorChar)
 
             Dim data As New DataObject()
             data.SetData(DataFormats.FileDrop, fileNames)

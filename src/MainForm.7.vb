@@ -669,6 +669,9 @@ Partial Friend NotInheritable Class MainForm
 						intNameStatus = 1
 					End If
 
+					' The selection is cleared first: Mono's TextBox fails when text that is all
+					' selected is replaced.
+					txtFontNameInfo.SelectionLength = 0
 					' show font info if name found and no error occurred
 					If mstrNewBase <> "" AndAlso intNameStatus <> 1 Then
 						txtFontNameInfo.Text = mstrFontInfo

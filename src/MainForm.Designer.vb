@@ -788,6 +788,7 @@ Partial Class MainForm
         '
         'tbaToolbar
         '
+        Me.tbaToolbar.AutoSize = False
         Me.tbaToolbar.ContextMenuStrip = Me.cmnuTBStrip
         Me.tbaToolbar.Dock = System.Windows.Forms.DockStyle.None
         Me.tbaToolbar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden

@@ -293,6 +293,27 @@ Friend Module Harness
         Return result
     End Function
 
+    ''' <summary>
+    ''' Sends real pointer input to the display, a chain of xdotool commands, and waits for it to
+    ''' be sent; called outside OnUI, so that the UI thread takes the input.
+    ''' </summary>
+    Sub XDoTool(ByVal commands As String)
+        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", commands) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>Whether the condition, checked on the UI thread, holds within ten seconds.</summary>
+    Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim holds As Boolean
+        For i As Integer = 1 To 100
+            OnUI(Sub() holds = condition())
+            If holds Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return False
+    End Function
+
     ''' <summary>The Options settings the program reads, as OptionsForm holds them.</summary>
     Function Options() As OptionsForm
         Return FontRenamer.My.MyProject.Forms.OptionsForm

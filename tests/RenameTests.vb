@@ -20,11 +20,16 @@ Public Class RenameTests
         Dim folder As String = TestFonts("min.ttf")
         Dim main As MainForm = StartMain("Path", folder, "ValidateOpt", "0")
         InfoOf(main, "min.ttf")
+        Dim inside As Point
         OnUI(Sub()
                  main.txtFontNameInfo.SelectionStart = main.txtFontNameInfo.Text.IndexOf("font file")
                  main.txtFontNameInfo.SelectionLength = "font file".Length
-                 Answering(Sub() main.cmnuTxtRenameToSel.PerformClick(), "btnYes")
+                 inside = main.txtFontNameInfo.PointToScreen(New Point(20, 10))
              End Sub)
+        ' A right-click in the panel opens the program's own menu.
+        XDoTool("mousemove " & inside.X & " " & inside.Y & " click 3")
+        Assert.True(WaitFor(Function() main.cmnuTextStrip.Visible))
+        OnUI(Sub() Answering(Sub() main.cmnuTxtRenameToSel.PerformClick(), "btnYes"))
         CloseMain(main)
         Assert.Equal(New String() {"font file.ttf"}, FilesOf(folder))
     End Sub

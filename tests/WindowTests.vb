@@ -15,7 +15,27 @@ Public Class WindowTests
                  CallPrivate(main.lstFiles, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, second.X + 2, second.Y + 2, 0))
                  Assert.Equal(Rectangle.Empty, GetPrivate(main, "dragBox"))
              End Sub)
+        ' Dragged onto another window, the file arrives as its path on this system.
+        Dim dropped As String = Nothing
+        Dim target As Form = Nothing
+        Dim from, onto As Point
+        Dim file As String = Nothing
+        OnUI(Sub()
+                 file = CStr(main.lstFiles.Items(1))
+                 target = New Form With {.AllowDrop = True, .StartPosition = FormStartPosition.Manual, .Location = New Point(0, 0), .Size = New Size(200, 200)}
+                 AddHandler target.DragEnter, Sub(s, e) e.Effect = DragDropEffects.Copy
+                 AddHandler target.DragDrop, Sub(s, e) dropped = CType(e.Data.GetData(DataFormats.FileDrop), String())(0)
+                 target.Show()
+                 Application.DoEvents()
+                 from = main.lstFiles.PointToScreen(main.lstFiles.GetItemRectangle(1).Location + New Size(2, 2))
+                 onto = target.PointToScreen(New Point(100, 100))
+             End Sub)
+        XDoTool(String.Format("mousemove {0} {1} mousedown 1 sleep 0.2 mousemove {2} {3} sleep 0.2 mousemove {4} {5} sleep 0.2 mousemove {6} {7} sleep 0.5 mouseup 1",
+                              from.X, from.Y, from.X + 20, from.Y + 20, (from.X + onto.X) \ 2, (from.Y + onto.Y) \ 2, onto.X, onto.Y))
+        Assert.True(WaitFor(Function() dropped IsNot Nothing))
+        OnUI(Sub() target.Close())
         CloseMain(main)
+        Assert.Equal(Path.Combine(folder, file), dropped)
     End Sub
 
     <Fact>
