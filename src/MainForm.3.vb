@@ -248,6 +248,7 @@ Partial Friend NotInheritable Class MainForm
             mnuMain.Left = 0
             tbaToolbar.Top = mnuMain.Height   ' don't set total height - messes everything up
             tbaToolbar.Left = 0
+            mintMenuHeight = mnuMain.Height
 
             If GetSetting(appName:=My.Application.Info.Title, section:="Settings", key:="MenuVisible", [default]:="True") = "True" Then
                 mnuMain.Visible = True
@@ -255,6 +256,7 @@ Partial Friend NotInheritable Class MainForm
                 cmnuMenuHide.Text = "Hide Main Men&u"
             Else
                 mnuMain.Visible = False
+                mnuMain.Height = 1      ' so the toolbar takes the hidden menu's place, as in mnuViewMenuHide_Click
                 mnuViewMenuHide.Text = "Show Main Men&u"
                 cmnuMenuHide.Text = "Show Main Men&u"
             End If

@@ -369,6 +369,7 @@ Partial Friend NotInheritable Class MainForm
             SetTextAndColors(fontDefault, tvDirs.ForeColor.ToArgb, tvDirs.BackColor.ToArgb)
             SetTabStops()
             mnuMain.Visible = True
+            mnuMain.Height = mintMenuHeight
             mnuViewMenuHide.Text = "Hide Main Men&u"
             cmnuMenuHide.Text = "Hide Main Men&u"
             tbaToolbar.Visible = True
@@ -393,12 +394,17 @@ Partial Friend NotInheritable Class MainForm
                 MsgBox("The main menu and the toolbar cannot be hidden at the same time.", MsgBoxStyle.Information)
                 Exit Sub
             Else
+                ' Mono's toolstrip panel keeps a hidden strip's row height, so the hidden menu is
+                ' made 1 pixel high (Mono's X11 driver can put a 0 back to the old height) and the
+                ' toolbar moves up into its place.
+                mnuMain.Height = 1
                 mnuMain.Visible = False
                 mnuViewMenuHide.Text = "Show Main Men&u"
                 cmnuMenuHide.Text = "Show Main Men&u"
             End If
         Else
             mnuMain.Visible = True
+            mnuMain.Height = mintMenuHeight
             mnuViewMenuHide.Text = "Hide Main Men&u"
             cmnuMenuHide.Text = "Hide men&u"
         End If
@@ -431,7 +437,7 @@ Partial Friend NotInheritable Class MainForm
                 ' tagged 5 becomes Chr(37) and a hidden one Chr(137). Visible and hidden codes
                 ' stay distinct only while tags are below 100.
                 Dim nButton As Integer = CInt(Val(tbaToolbar.Items(i).Tag)) + 32
-                If Not tbaToolbar.Items(i).Visible Then nButton += 100
+                If Not tbaToolbar.Items(i).Available Then nButton += 100
                 sbToolbar.Append(Chr(nButton))
             Next
             SaveSetting(My.Application.Info.Title, "Settings", "ToolbarLayout", sbToolbar.ToString)

@@ -62,6 +62,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private stopWatch As System.Diagnostics.Stopwatch
     Private mintExitCode As Integer
+    Private mintMenuHeight As Integer   ' the main menu's height, given back when it shows again
     ''' <summary>
     ''' This is Nothing until allocated. UBound or Length on it before then throws.
     ''' </summary>

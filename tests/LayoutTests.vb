@@ -32,6 +32,34 @@ Public Class LayoutTests
     End Sub
 
     <Fact>
+    Public Sub ANarrowWindowSavesEveryButtonAndTheToolbarTakesTheHiddenMenusPlace()
+        Dim inPanel As Func(Of MainForm, Boolean) =
+            Function(m) Rectangle.Intersect(m.tstMain.TopToolStripPanel.ClientRectangle, m.tbaToolbar.Bounds).Height >= m.tbaToolbar.Height - 1
+        Dim main As MainForm = StartMain("Path", NewFolder(), "MainWidth2", "400")
+        Dim hidden As Integer
+        OnUI(Sub()
+                 hidden = main.tbaToolbar.Items.Cast(Of ToolStripItem).Count(Function(b) Not b.Available)
+                 Answering(Sub() Click(main, "mnuViewTBCustomize_Click"),
+                           Sub(f As Form)
+                               CType(f, CustomizeForm).lstVis.SelectedItem = "Rename All"
+                               Press(f, "btnDown")
+                               Press(f, "btnUp")
+                               Press(f, "btnOK")
+                           End Sub)
+                 main.mnuViewMenuHide.PerformClick()
+                 Assert.True(inPanel(main))
+                 main.mnuViewMenuHide.PerformClick()
+                 Assert.True(main.mnuMain.Height > 1 AndAlso main.tbaToolbar.Top >= main.mnuMain.Bottom AndAlso inPanel(main))
+             End Sub)
+        Dim layout As String = GetSetting(My.Application.Info.Title, "Settings", "ToolbarLayout")
+        CloseMain(main)
+        Assert.Equal(hidden, layout.Count(Function(c) Asc(c) >= 132))
+        main = StartMain("MainWidth2", "400", "MenuVisible", "False", "ToolbarLayout", layout)
+        OnUI(Sub() Assert.True(inPanel(main)))
+        CloseMain(main)
+    End Sub
+
+    <Fact>
     Public Sub MoveUpPassesAHiddenButtonWhileTheToolbarIsHidden()
         Dim main As MainForm = StartMain("Path", NewFolder())
         OnUI(Sub()
