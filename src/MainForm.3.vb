@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class MainForm
 
             ' Any value without a colon counts as relative, for example "Fonts". "C:\Fonts" is
             ' absolute, and so is "/srv/fonts" where the system's separator is "/".
-            If OptionsForm.gstrCopyPath.IndexOf(":") < 0 AndAlso Not (OptionsForm.gstrCopyPath.StartsWith("/") AndAlso IO.Path.DirectorySeparatorChar = "/"c) Then
+            If Not IsFullCopyPath(OptionsForm.gstrCopyPath) Then
                 ' relative path
                 mblnRelPath = True
             Else

@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class MainForm
 				RefreshFolderTree(tvDirs.SelectedNode.FullPath)
 
 				' set relative path switch for copy path display
-				If OptionsForm.gstrCopyPath.IndexOf(":") >= 0 OrElse (OptionsForm.gstrCopyPath.StartsWith("/") AndAlso Path.DirectorySeparatorChar = "/"c) Then
+				If IsFullCopyPath(OptionsForm.gstrCopyPath) Then
 					mblnRelPath = False
 				Else
 					mblnRelPath = True

@@ -216,6 +216,14 @@ Friend Module MainModule
         Return folder & "\" & fileName
     End Function
 
+    ''' <summary>
+    ''' Whether a move and copy path is a full one rather than a subfolder name: it holds a drive
+    ''' colon, as "C:\Fonts" does, or starts at the root of a system whose separator is "/".
+    ''' </summary>
+    Friend Function IsFullCopyPath(ByVal copyPath As String) As Boolean
+        Return copyPath.IndexOf(":") >= 0 OrElse (copyPath.StartsWith("/") AndAlso IO.Path.DirectorySeparatorChar = "/"c)
+    End Function
+
     <StructLayout(LayoutKind.Sequential)>
     Friend Structure DEV_BROADCAST_HDR
         Dim dbch_size, dbch_devicetype, dbch_reserved As Integer

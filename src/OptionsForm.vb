@@ -241,7 +241,7 @@ Friend NotInheritable Class OptionsForm
             ' Is it a subfolder of the selected path?
             ' Drive is always present for top level folders, or folder must start with '\'; a
             ' path rooted on a system whose separator is "/" is a full path too
-            If txtCopyPath.Text.IndexOf(":") >= 0 OrElse (txtCopyPath.Text.StartsWith("/") AndAlso Path.DirectorySeparatorChar = "/"c) Then
+            If IsFullCopyPath(txtCopyPath.Text) Then
                 ' Throws for a malformed path or unknown drive, and the Catch below then falls
                 ' back to the default folder.
                 Dim dr As DriveInfo = My.Computer.FileSystem.GetDriveInfo(txtCopyPath.Text)
