@@ -12,7 +12,7 @@ Friend NotInheritable Class AboutForm
 
     Private Sub frmAbout_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim tempStr As String
-        tempStr = "Version " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & " "
+        tempStr = "Version " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build
         ' The revision is appended only when it is nonzero.
         If My.Application.Info.Version.MinorRevision > 0 Then
             tempStr = tempStr & "." & CStr(My.Application.Info.Version.MinorRevision)

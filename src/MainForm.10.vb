@@ -173,6 +173,7 @@ Partial Friend NotInheritable Class MainForm
       strMsg = "Renaming folder """ & tvDirs.SelectedNode.FullPath & _
                       """ terminated. Error in procedure " & Reflection.MethodBase.GetCurrentMethod.Name & "(B)."
       DisplayErrorMsg(strMsg, e, 4, strOldFile, "")
+      If blnLog Then wLog.Close()
       Exit Sub
     End Try
 

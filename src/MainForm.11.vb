@@ -37,18 +37,18 @@ Partial Friend Class MainForm
         strOldFullName = mstrOldDir & mstrOldBase & OldExt
         strNewFullName = mstrNewDir & mstrNewBase & NewExt
 
-        'Per user request, the read only attribute of output files can be reset here.
-        If OptionsForm.gchkReadOnlyOpt = CheckState.Checked Then
-            ' This runs outside the Try, so an exception here is not handled by this procedure's
-            ' error handler. The flag is cleared on the source file itself, even for a copy.
-            fattr = My.Computer.FileSystem.GetFileInfo(strOldFullName).attributes
-            If (fattr And FileAttributes.ReadOnly) <> 0 Then
-                fattr = fattr And Not FileAttributes.ReadOnly
-                File.SetAttributes(strOldFullName, fattr)
-            End If
-        End If
-
         Try
+
+            'Per user request, the read only attribute of output files can be reset here.
+            ' A missing file is left to the checks below. The flag is cleared on the source file
+            ' itself, even for a copy.
+            If OptionsForm.gchkReadOnlyOpt = CheckState.Checked AndAlso File.Exists(strOldFullName) Then
+                fattr = My.Computer.FileSystem.GetFileInfo(strOldFullName).attributes
+                If (fattr And FileAttributes.ReadOnly) <> 0 Then
+                    fattr = fattr And Not FileAttributes.ReadOnly
+                    File.SetAttributes(strOldFullName, fattr)
+                End If
+            End If
 
             ' The inner Do runs only once: a successful pass ends with Exit Sub, and Exit Do is
             ' taken only when the target name is taken, which leads to the numbered-suffix search

@@ -1693,6 +1693,8 @@ CheckExtension:
             End If
 
         Finally
+            ' The wait cursor set for a .pfm file is reset on its early returns too.
+            Me.Cursor = Cursors.Default
             ' Release file.
             If blnIsFileOpen Then
                 ' This runs on every Exit Sub inside the Try as well, so the early returns need no

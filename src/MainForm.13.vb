@@ -377,8 +377,7 @@ Partial Friend NotInheritable Class MainForm
             ' convert to bytes
             intStrConCount = 0
             ' bytOrig has strIn.Length + 1 slots and NUL characters are skipped, so the unused
-            ' tail stays zero. The whole array is converted, so each of those zero bytes adds a
-            ' U+0000 character to the result.
+            ' tail stays zero. Only the intStrConCount bytes filled are converted.
             For intStrCount As Integer = 0 To strIn.Length - 1
                 If AscW(strIn.Substring(intStrCount, 1)) > 0 Then
                     ' Asc gives the ANSI code, and a value above 255, such as a double-byte
@@ -393,7 +392,7 @@ Partial Friend NotInheritable Class MainForm
             bytConv = System.Text.Encoding.Convert( _
                       System.Text.Encoding.GetEncoding(intCP), _
                       System.Text.Encoding.Unicode, _
-                      bytOrig)
+                      bytOrig, 0, intStrConCount)
             strConv = System.Text.Encoding.Unicode.GetString(bytConv)
 
             If blnMac Then

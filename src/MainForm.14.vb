@@ -521,6 +521,11 @@ Partial Friend NotInheritable Class MainForm
                 & """" & strLogFile & """."
             MsgBox(strTemp, MsgBoxStyle.Information, Application.ProductName & " Error Log")
         Catch
+            ' The log is closed so that its file is not left open; a second failure is dropped.
+            Try
+                If tw IsNot Nothing Then tw.Close()
+            Catch
+            End Try
         End Try
     End Sub
     ''' <summary>
@@ -574,8 +579,8 @@ Partial Friend NotInheritable Class MainForm
                         Return "Windows 95"
 
                     Case 10
-                        temp = Environment.OSVersion.Version.Revision.ToString(Globalization.CultureInfo.InvariantCulture)
-                        If temp = "2222A" Then
+                        temp = Environment.OSVersion.Version.Build.ToString(Globalization.CultureInfo.InvariantCulture)
+                        If temp = "2222" Then
                             Return "Windows 98 Second Edition"
                         Else
                             Return "Windows 98"

@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class MainForm
         Return s
     End Function
     Private Sub SetTabStops()
-        Dim my_tabs(2) As IntPtr
+        Dim my_tabs(2) As Integer
         Dim my_factor As Single
         ' Set tab stops using DS_* metrics:
         '   155 = .lblCopyright.Left  = .txtCopyright.Left
@@ -90,11 +90,11 @@ Partial Friend NotInheritable Class MainForm
         '   255 = .txtVersion.Left
         my_factor = (1 + (tvDirs.Font.Size / 8)) / 2
         ' my_factor lies halfway between 1 and size/8. Size 8 gives 1, and size 12 gives 1.25,
-        ' making the stops 155, 256 and 319 (CLng rounds 256.25 and 318.75). The first stop never
+        ' making the stops 155, 256 and 319 (CInt rounds 256.25 and 318.75). The first stop never
         ' scales.
-        my_tabs(0) = CType(155, IntPtr)
-        my_tabs(1) = CType(CLng(205 * my_factor), IntPtr)
-        my_tabs(2) = CType(CLng(255 * my_factor), IntPtr)
+        my_tabs(0) = 155
+        my_tabs(1) = CInt(205 * my_factor)
+        my_tabs(2) = CInt(255 * my_factor)
         ' The number of stops goes in WParam. EM_SETTABSTOPS measures stops in dialog template
         ' units, not pixels.
         NativeMethods.SendMessage(txtFontNameInfo.Handle, EM_SETTABSTOPS, CType(3, IntPtr), my_tabs(0))
@@ -149,7 +149,8 @@ Partial Friend NotInheritable Class MainForm
         If Me.Left < Screen.GetWorkingArea(Me).Left Then Me.Left = Screen.GetWorkingArea(Me).Left
     End Sub
     Protected Overrides Sub WndProc(ByRef m As Message)
-        Select Case m.WParam.ToInt32
+        ' Only a device change message carries a device event in WParam.
+        Select Case If(m.Msg = WM_DEVICECHANGE, m.WParam.ToInt32, 0)
 
             Case DBT_DEVICEARRIVAL
                 Dim dbch As DEV_BROADCAST_HDR

@@ -234,10 +234,10 @@ Partial Friend NotInheritable Class MainForm
                         If splV.Panel2Collapsed = False Then
                             Select Case e.KeyCode
                                 Case Keys.Down
-                                    If splV.SplitterDistance + intY + splV.SplitterWidth + splV.Panel2MinSize < splV.Width Then
+                                    If splV.SplitterDistance + intY + splV.SplitterWidth + splV.Panel2MinSize < splV.Height Then
                                         splV.SplitterDistance += intY
                                     Else
-                                        splV.SplitterDistance = splV.Width - splV.Panel2MinSize - splV.SplitterWidth
+                                        splV.SplitterDistance = splV.Height - splV.Panel2MinSize - splV.SplitterWidth
                                     End If
                                     e.SuppressKeyPress = True       'removes the beep
                                 Case Keys.Up
@@ -649,8 +649,8 @@ Partial Friend NotInheritable Class MainForm
         ' the current directory on drive C.
         tiParent = New DirectoryInfo(tnParent.FullPath & "\")
         Me.Cursor = Cursors.WaitCursor
-        ' An IO or security error stops the loop without a message. Folders added before the error
-        ' stay in the tree.
+        ' An IO, security or access-denied error stops the loop without a message. Folders added
+        ' before the error stay in the tree.
         Try
             ' A folder is shown only if each of the hidden and system attributes is either absent
             ' or allowed by its View option.
@@ -674,6 +674,7 @@ Partial Friend NotInheritable Class MainForm
                 End If
             Next
         Catch exc As IO.IOException
+        Catch exc As UnauthorizedAccessException
         Catch exc As SecurityException
             'do nothing
         Catch exc As Exception

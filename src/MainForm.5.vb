@@ -365,8 +365,8 @@ Partial Friend Class MainForm
 
                     If e.Control Then
                         cmnuFilSelectAll_Click(cmnuFilSelectAll, New System.EventArgs)
+                        e.SuppressKeyPress = True
                     End If
-                    e.SuppressKeyPress = True
 
             End Select ' e.KeyCode
 
@@ -679,7 +679,7 @@ Partial Friend Class MainForm
                 hResult = ShellExecute(Me.Handle, "", strPath1, _
                          vbNullString, vbNullString, 1)
 
-                If hResult.ToInt32 = 0 Then 'zero means not found
+                If hResult.ToInt64 <= 32 Then 'a value up to 32 is an error code
                     msg = "No viewer is associated with the file " _
                         & strPath1 & "." & vbCrLf
                     msg &= "You must associate a viewer " _

@@ -107,11 +107,14 @@ Partial Friend NotInheritable Class MainForm
                               "Make sure you have permission to modify the file and the file is accessible.")
             RefreshFileList()
         Catch ex As Exception
-            ' Only error number 5 gets a message. Any other exception ends the command with no
-            ' message and no refresh.
+            ' Error number 5 gets a warning; any other exception is reported as an error.
             If Err.Number = 5 Then
                 DisplayWarningMsg("Unable to delete file """ & sFilePath & """.", _
                                   "Make sure file is accessible.")
+                RefreshFileList()
+            Else
+                DisplayErrorMsg("Error in procedure " & _
+                    System.Reflection.MethodBase.GetCurrentMethod().Name & ".", ex, 1, "", "")
                 RefreshFileList()
             End If
         Finally
@@ -184,8 +187,8 @@ Partial Friend NotInheritable Class MainForm
                 Exit Sub
             End If
             hResult = NativeMethods.ShellExecute(Me.Handle, "open", sXrefFullPath, Nothing, Nothing, 1)
-            ' A zero return is reported as no associated viewer.
-            If hResult.ToInt32 = 0 Then
+            ' A return of 32 or less, an error code, is reported as no associated viewer.
+            If hResult.ToInt64 <= 32 Then
                 sMsg = "No viewer is associated with the file " & sXrefFullPath & "." & vbNewLine
                 sMsg += "You must associate a viewer with this file type in My Computer or Explorer."
                 MsgBox(sMsg, MsgBoxStyle.Exclamation, Application.ProductName & " View Xref File")
@@ -231,8 +234,11 @@ Partial Friend NotInheritable Class MainForm
                 UpdateMRU("")
             End If
             UpdateStatus()
-        Catch
+        Catch ex As Exception
             Cursor = Cursors.Default
+            stsFiles.Text = ""
+            DisplayErrorMsg("Error in procedure " & _
+                System.Reflection.MethodBase.GetCurrentMethod().Name & ".", ex, 1, "", "")
         End Try
     End Sub
 
@@ -425,7 +431,10 @@ Partial Friend NotInheritable Class MainForm
             nResult = CustomizeForm.ShowDialog(Me)
             Me.KeyPreview = True
             ' On Cancel the toolbar items are left as they were and no layout is saved.
-            If nResult = DialogResult.Cancel Then Exit Sub
+            If nResult = DialogResult.Cancel Then
+                tbaToolbar.CanOverflow = True
+                Exit Sub
+            End If
             tbaToolbar.Items.Clear()
             tbaToolbar.Items.AddRange(tbaActual)
             tbaToolbar.Visible = True

@@ -409,6 +409,9 @@ Partial Friend NotInheritable Class MainForm
 				End If
 			Next intI1
 
+			' The loop left the last tried extension in mstrOldExt; a Type 1 font was a .pfb.
+			If blnT1Font Then mstrOldExt = strT1Ext(0)
+
 			If intCnt > 0 Then
 				' update file & folder list
 				RefreshFileList()

@@ -96,9 +96,10 @@ Partial Friend NotInheritable Class MainForm
                 StatusForm.btnStop.Enabled = True
                 If My.Computer.FileSystem.DirectoryExists(strActive) Then
                     ' Dir with the Directory attribute also returns ordinary files, hence the
-                    ' attribute test below. Dir returns an empty string when the folder is
+                    ' attribute test below. Hidden and system folders are asked for too, and the
+                    ' View options decide below. Dir returns an empty string when the folder is
                     ' exhausted.
-                    strCurrentFolder = Dir(strActive, FileAttribute.Directory Or FileAttribute.ReadOnly)
+                    strCurrentFolder = Dir(strActive, FileAttribute.Directory Or FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System)
                     Do While strCurrentFolder IsNot Nothing AndAlso strCurrentFolder.Length > 0
                         currAttr = My.Computer.FileSystem.GetFileInfo(strActive + strCurrentFolder).Attributes
                         If (currAttr And FileAttributes.Directory) = FileAttributes.Directory Then

@@ -195,6 +195,7 @@ Friend Module MainModule
     End Enum
 
     Friend Const EM_SETTABSTOPS As Integer = &HCB
+    Friend Const WM_DEVICECHANGE As Integer = &H219
     Friend Const DBT_DEVICEARRIVAL As Integer = &H8000
     Friend Const DBT_DEVICEREMOVECOMPLETE As Integer = &H8004
     Friend Const DBT_DEVTYP_VOLUME As Integer = 2
@@ -302,7 +303,7 @@ Friend Module MainModule
         End Function
 
         <DllImport("user32.dll")>
-        Friend Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByRef lParam As IntPtr) As IntPtr
+        Friend Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByRef lParam As Integer) As IntPtr
         End Function
 
         <DllImport("shell32.dll", CharSet:=CharSet.Unicode)>

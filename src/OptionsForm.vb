@@ -63,12 +63,13 @@ Friend NotInheritable Class OptionsForm
     End Sub
 
     ''' <summary>
-    ''' Writes every field to the per-user settings store on each close, whatever the DialogResult.
-    ''' The fields are saved, not the controls, so only what SaveOptionControls or
-    ''' GetSettingsFromReg last put there persists.
+    ''' Writes every field to the per-user settings store on each close. The fields are saved, not
+    ''' the controls; a close other than OK first reloads them from the store, so values that a
+    ''' rejected OK copied from the controls are not kept.
     ''' </summary>
     Private Sub frmOptions_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) _
      Handles Me.FormClosed
+        If Me.DialogResult <> DialogResult.OK Then GetSettingsFromReg()
         ' Booleans are stored as the strings "True" and "False". CheckState fields are stored as
         ' their numeric value through CStr, e.g. Unchecked gives "0" and Checked gives "1".
         ' GetSettingsFromReg reads them back in the same form.
@@ -145,9 +146,9 @@ Friend NotInheritable Class OptionsForm
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Reloads the stored values because btnOK copies the controls into the fields before its
-        ' checks. After a rejected OK the fields would otherwise hold unconfirmed values, and
-        ' FormClosed writes them back. Esc also reaches this handler, since CancelButton is
-        ' btnCancel; the title-bar close button does not.
+        ' checks. After a rejected OK the fields would otherwise hold unconfirmed values. Esc also
+        ' reaches this handler, since CancelButton is btnCancel; for the title-bar close button
+        ' FormClosed reloads them.
         GetSettingsFromReg()
         Me.DialogResult = DialogResult.Cancel
         Me.Close()

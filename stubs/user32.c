@@ -3,7 +3,7 @@
  * system, which is not rebuilt: SendMessage does nothing and answers 0. */
 #include <stdint.h>
 
-intptr_t SendMessage(void *hwnd, int msg, intptr_t wparam, intptr_t *lparam)
+intptr_t SendMessage(void *hwnd, int msg, intptr_t wparam, int32_t *lparam)
 {
     (void)hwnd; (void)msg; (void)wparam; (void)lparam;
     return 0;

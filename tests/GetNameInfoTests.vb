@@ -116,6 +116,8 @@ Public Class GetNameInfoTests
                  Assert.Equal("A.B", fix("..A...B.."))
                  Options().gshrOtherOpt = 0
                  Assert.StartsWith("Internal file name contains invalid character(s).", fix("A:B"))
+                 ' A code-page name converts to its characters alone, with no NUL after them.
+                 Assert.Equal("AB", CStr(CallPrivate(main, "UnicodeFromCP", "A" & vbNullChar & "B", 932, False)))
              End Sub)
         CloseMain(main)
     End Sub

@@ -23,6 +23,22 @@ Public Class OptionsTests
                            End Sub)
                  Assert.Equal("*.ttf;*.ttc;*.pfb;*.fon", GetSetting(My.Application.Info.Title, "Settings", "Pattern"))
                  Assert.Contains("min.ttf", main.lstFiles.Items.Cast(Of String))
+                 ' A rejected OK followed by the title-bar close keeps the stored types.
+                 Dim dialog As OptionsForm = Nothing
+                 Dim said As List(Of String) = Answering(Sub() main.mnuToolsOptions.PerformClick(),
+                           Sub(f As Form)
+                               dialog = CType(f, OptionsForm)
+                               For Each box As CheckBox In {dialog.chkTTF, dialog.chkOTF, dialog.chkPFB, dialog.chkFON, dialog.chkEPS}
+                                   box.Checked = False
+                               Next
+                               f.BeginInvoke(Sub() Press(f, "btnOK"))
+                           End Sub,
+                           Sub(f As Form)
+                               Press(f, "OK")
+                               dialog.BeginInvoke(Sub() dialog.Close())
+                           End Sub)
+                 Assert.Contains("You must check at least one type", said(1))
+                 Assert.Equal("*.ttf;*.ttc;*.pfb;*.fon", GetSetting(My.Application.Info.Title, "Settings", "Pattern"))
              End Sub)
         CloseMain(main)
     End Sub

@@ -29,6 +29,23 @@ Public Class RenameAllRulesTests
     End Sub
 
     <Fact>
+    Public Sub AMissingFileIsLoggedAsUnprocessedWithTheReadOnlyOption()
+        Dim folder As String = NewFolder()
+        Dim main As MainForm = StartMain("Path", folder, "ReadOnlyOpt", "1")
+        OnUI(Sub()
+                 SetPrivate(main, "mstrOldDir", folder & "\")
+                 SetPrivate(main, "mstrOldBase", "gone")
+                 SetPrivate(main, "mstrNewDir", folder & "\")
+                 SetPrivate(main, "mstrNewBase", "Test")
+                 Using log As New StreamWriter(Path.Combine(folder, "log.txt"))
+                     CallPrivate(main, "RenameIt", 0, ".ttf", ".ttf", True, log)
+                 End Using
+             End Sub)
+        CloseMain(main)
+        Assert.StartsWith("Unable to process", File.ReadAllText(Path.Combine(folder, "log.txt")))
+    End Sub
+
+    <Fact>
     Public Sub MoveAndCopyLandInTheCopyFolder()
         Dim moved As String = TestFonts("min.ttf")
         RenameAll(moved, "mnuFolderMoveAll", "ValidateOpt", "0")

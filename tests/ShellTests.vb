@@ -12,6 +12,9 @@ Public Class ShellTests
                  main.lstFiles.ClearSelected()
                  main.lstFiles.SelectedItem = "min.ttf"
                  Click(main, "mnuFileProperties_Click")
+                 ' A file that the shell cannot open is reported.
+                 File.Delete(Path.Combine(folder, "min.ttf"))
+                 Assert.Contains("No viewer is associated with the file", Answering(Sub() Click(main, "mnuFileSample_Click"), "OK").Single())
              End Sub)
         CloseMain(main)
         Dim reports As String = File.ReadAllText(log)

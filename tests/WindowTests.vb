@@ -47,6 +47,9 @@ Public Class WindowTests
                  Dim volume As IntPtr = Marshal.AllocHGlobal(32)
                  Try
                      Marshal.StructureToPtr(New DEV_BROADCAST_VOLUME With {.dbcv_size = 18, .dbcv_devicetype = 2}, volume, False)
+                     ' Another message with the same parameters is no device change.
+                     CallPrivate(main, "WndProc", Message.Create(main.Handle, &H400, New IntPtr(&H8000), volume))
+                     Assert.DoesNotContain("new.ttf", main.lstFiles.Items.Cast(Of String))
                      CallPrivate(main, "WndProc", Message.Create(main.Handle, &H219, New IntPtr(&H8000), volume))
                  Finally
                      Marshal.FreeHGlobal(volume)
