@@ -111,12 +111,11 @@ Partial Friend NotInheritable Class MainForm
             If Err.Number = 5 Then
                 DisplayWarningMsg("Unable to delete file """ & sFilePath & """.", _
                                   "Make sure file is accessible.")
-                RefreshFileList()
             Else
                 DisplayErrorMsg("Error in procedure " & _
                     System.Reflection.MethodBase.GetCurrentMethod().Name & ".", ex, 1, "", "")
-                RefreshFileList()
             End If
+            RefreshFileList()
         Finally
             Me.Cursor = Cursors.Default
             If OptionsForm.gchkNoConfirmOpt = CheckState.Checked Then

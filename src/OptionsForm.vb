@@ -145,11 +145,8 @@ Friend NotInheritable Class OptionsForm
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' Reloads the stored values because btnOK copies the controls into the fields before its
-        ' checks. After a rejected OK the fields would otherwise hold unconfirmed values. Esc also
-        ' reaches this handler, since CancelButton is btnCancel; for the title-bar close button
-        ' FormClosed reloads them.
-        GetSettingsFromReg()
+        ' FormClosed reloads the stored values for Cancel, Esc (CancelButton is btnCancel) and the
+        ' title-bar close alike, since btnOK copies the controls into the fields before its checks.
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
