@@ -824,7 +824,7 @@ Partial Friend Class MainForm
                 ' Index 0 is the selected file itself: its name info is read, and if it is missing
                 ' the whole operation stops. Later indexes are associated files, which are simply
                 ' skipped when absent. Only a .pfb selection goes past index 0.
-                For intCount2 = 0 To 6
+                For intCount2 = 0 To UB_T1EXT
                     'For Type 1 fonts, try each associated extension.
                     If blnTYP1 Then
                         strExt = strT1Ext(intCount2)
@@ -860,7 +860,7 @@ Partial Friend Class MainForm
                     If OptionsForm.gchkFlagBadOpt = CheckState.Checked _
                       AndAlso (mstrNewBase = "" _
                       OrElse mstrNewBase = "[INVALID]" _
-                      OrElse intNameStatus = 1) Then
+                      OrElse intNameStatus = BAD_NAME) Then
                         ' The length check guards Substring. A name that already starts with
                         ' "(BAD)" keeps its old name, so renaming again never stacks prefixes.
                         ' Example: "Foo" becomes "(BAD)Foo.pfb", while "(BAD)Foo" stays unchanged.
@@ -877,7 +877,7 @@ Partial Friend Class MainForm
                         End If
                     '=====================Probably invalid names===================
                     ElseIf OptionsForm.gchkFlagInvOpt = CheckState.Checked _
-                      AndAlso intNameStatus = 3 Then
+                      AndAlso intNameStatus = INVALID_FONT Then
                         If strNewFile.Length >= 5 Then
                             If strNewFile.Substring(0, 5) <> "(INV)" Then
                                 strNewName = "(INV)" & strNewFile & strExt

@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class MainForm
                 Case Else
                     Try
                         'MRU list
-                        For intIndex = 1 To 4
+                        For intIndex = 1 To MAX_MRU
                             ' MRU entries are kept in slots 1 to 4 of mstrMRU and saved as MRU1 to
                             ' MRU4.
                             SaveSetting(My.Application.Info.Title, _

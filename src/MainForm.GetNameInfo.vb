@@ -73,10 +73,10 @@ Partial Friend NotInheritable Class MainForm
         intNewBasePriority = 99
         lngTTCDirLoc = 0
         blnIsFileOpen = False
-        ' On return, intNameStatus 0 means mstrNewBase holds a name. Status 1 means it holds an
-        ' error message, 2 means it holds a warning action after an I/O error, and 3 means the
-        ' font failed the install test.
-        intNameStatus = 0
+        ' On return, VALID_NAME means mstrNewBase holds a name. BAD_NAME means it holds an
+        ' error message, ERROR_NAME means it holds a warning action after an I/O error, and
+        ' INVALID_FONT means the font failed the install test.
+        intNameStatus = VALID_NAME
         blnMacSpecific = False
         strTypeface = ""
         strDateInfo = ""
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class MainForm
                     Case "doc", "pdf", "wri", "rtf", "bmp", "gif", "jpg", "png", "txt", "htm"
                         strExtension = "." & strTempName
                         mstrNewBase = "Renaming not supported for this file type."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                 End Select
             End If
@@ -294,7 +294,7 @@ CheckFileSize:
             '****************************************
             If lngFileSize = 0 Then
                 mstrNewBase = "Zero length file." & vbCrLf & "Suggested action: Delete empty file."
-                intNameStatus = 1
+                intNameStatus = BAD_NAME
                 Exit Sub
             End If
 
@@ -306,7 +306,7 @@ CheckFileSize:
                 ' This check follows the zero-length test, so an empty "._" file is reported as
                 ' zero length.
                 mstrNewBase = "Unsupported file type: Mac resource fork file." & vbCrLf
-                intNameStatus = 1
+                intNameStatus = BAD_NAME
                 Exit Sub
             End If
 
@@ -327,7 +327,7 @@ CheckFileSize:
             End If
             ' Every file that matched no signature or extension ends here. CheckExtension is
             ' reached only through GoTo.
-            intNameStatus = 1
+            intNameStatus = BAD_NAME
             Exit Sub
 
             '****************************************
@@ -358,7 +358,7 @@ CheckExtension:
                         mstrNewBase = "Invalid file: Bad number of table directory entries " & _
                             "(" & intNumberOfTables.ToString("###,##0") & ")." & _
                             vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -431,7 +431,7 @@ CheckExtension:
                     If lngOTFNameTableLen = 0 Then
                         mstrNewBase = "Invalid file: Zero name table length." & _
                             vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -439,7 +439,7 @@ CheckExtension:
                     If lngOTFNameTable = 0 OrElse Len(arrOTFNameTableHeader) + lngOTFNameTable > lngFileSize Then
                         mstrNewBase = "Invalid file: Bad name table offset (" & lngOTFNameTable.ToString("##,###,##0") & ")." & _
                             vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -459,7 +459,7 @@ CheckExtension:
                         mstrNewBase = "Invalid file: Bad number of name records " & _
                             "(" & uNameCount.ToString("###,##0") & ")." & _
                             vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -777,7 +777,7 @@ CheckExtension:
                             End If
                             mstrNewBase = "Missing, corrupt or invalid internal font name. (A PostScript name may be valid.)" & vbCrLf & _
                                 "Suggested action: View Font Name Info and/or confirm that file is too corrupt to display by the Windows font viewer."
-                            intNameStatus = 1
+                            intNameStatus = BAD_NAME
                             Exit Sub
                         End If
                     Next ii
@@ -791,7 +791,7 @@ CheckExtension:
                     Else
                         mstrNewBase = "Invalid file: Bad text segment length (" & CType(arrSegmentHeader, SegmentHeader).PSLen.ToString("###,###,##0") & ")." & _
                             vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -880,7 +880,7 @@ CheckExtension:
                     If strNewBase = "" Then
                         mstrNewBase = "Invalid file: Missing internal font name." & _
                             vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -932,7 +932,7 @@ CheckExtension:
 
                     If strNewBase = "" Then
                         mstrNewBase = "Invalid file: missing internal font name."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -952,7 +952,7 @@ CheckExtension:
                         ' A relocation table offset below 40, or a zero pointer, means there is no
                         ' new-style header to follow.
                         mstrNewBase = "Invalid file: Bad pointer to NE header." & vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -978,7 +978,7 @@ CheckExtension:
                             uAlign = CShort(2 ^ uAlign)
                         Else
                             mstrNewBase = "Invalid file format: Bad alignment shift (" & uAlign.ToString() & ")." & vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                            intNameStatus = 1
+                            intNameStatus = BAD_NAME
                             Exit Sub
                         End If
 
@@ -1101,7 +1101,7 @@ CheckExtension:
                         If frd.resError > 0 OrElse frd.index = 0 Then
                             ' frd.index counts the fonts found, so 0 means no name is available.
                             mstrNewBase = "Unable to extract resource from Portable Executable (PE) file." & vbCrLf & "Error code:" & frd.resError & vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                            intNameStatus = 1
+                            intNameStatus = BAD_NAME
                             Exit Sub
                         End If
 
@@ -1127,7 +1127,7 @@ CheckExtension:
                         End If
                     Else
                         mstrNewBase = "Invalid file format: Missing or unsupported NE header." & vbCrLf & "Suggested action: Confirm that file is too corrupt to display by the Windows font viewer."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1167,7 +1167,7 @@ CheckExtension:
                     ' Read PFM header.
                     If lngFileSize < Len(arrPFMHeader) Then
                         mstrNewBase = "Invalid file: truncated PFM header."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1219,7 +1219,7 @@ CheckExtension:
                     ' The file must hold the header and the extension block that follows it.
                     If lngFileSize < iTempLen + Len(arrPFMExtension) - 1 Then
                         mstrNewBase = "Possibly invalid file: truncated PFM extension."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1243,7 +1243,7 @@ CheckExtension:
                     ' against the file size.
                     If iTempLen < 0 OrElse iTempLen > lngFileSize Then
                         mstrNewBase = "Possibly invalid file: corrupt ExtMetrics offset."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1289,7 +1289,7 @@ CheckExtension:
 
                     If iTempLen < 0 OrElse iTempLen > lngFileSize Then
                         mstrNewBase = "Possibly invalid file: corrupt Device offset."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1306,7 +1306,7 @@ CheckExtension:
 
                     If iTempLen < 0 OrElse iTempLen > lngFileSize Then
                         mstrNewBase = "Possibly invalid file: corrupt Face offset."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1323,7 +1323,7 @@ CheckExtension:
 
                     If iTempLen < 0 OrElse iTempLen > lngFileSize Then
                         mstrNewBase = "Possibly invalid file: corrupt DriverInfo offset."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1508,7 +1508,7 @@ CheckExtension:
 
                     If strNewBase = "" Then
                         mstrNewBase = "Invalid file format: Missing internal name." & vbCrLf & "Suggested action: Rename manually."
-                        intNameStatus = 1
+                        intNameStatus = BAD_NAME
                         Exit Sub
                     End If
 
@@ -1526,7 +1526,7 @@ CheckExtension:
                     strNewBase = "[INVALID]"
                 Else
                     mstrNewBase = "Internal file name corrupt." & vbCrLf & "Suggested action: View Font Name Info and/or confirm that file is too corrupt to display by the Windows font viewer."
-                    intNameStatus = 1
+                    intNameStatus = BAD_NAME
                     Exit Sub
                 End If
             End If
@@ -1537,12 +1537,12 @@ CheckExtension:
                 ' renaming.
                 mstrNewBase = "File path exceeds " & 260 & " characters." & vbCrLf & _
                     "Suggested action: Check to see if your folder structure is too complex."
-                intNameStatus = 1
+                intNameStatus = BAD_NAME
                 Exit Sub
             End If
 
             ' Optionally test whether the font can be installed.
-            If My.Forms.OptionsForm.gchkValidateOpt = CheckState.Checked AndAlso intNameStatus = 0 AndAlso My.Forms.OptionsForm.gchkFlagInvOpt = CheckState.Checked Then
+            If My.Forms.OptionsForm.gchkValidateOpt = CheckState.Checked AndAlso intNameStatus = VALID_NAME AndAlso My.Forms.OptionsForm.gchkFlagInvOpt = CheckState.Checked Then
                 strOldExtLower = mstrOldExt.ToLower(System.Globalization.CultureInfo.InvariantCulture)
                 Select Case strOldExtLower
                     Case ".ttf", ".otf", ".pfb", ".fon", ".ttc"
@@ -1570,12 +1570,12 @@ CheckExtension:
 
                         If res > 0 Then
                             NativeMethods.RemoveFontResource(strTemp)
-                            intNameStatus = 0
+                            intNameStatus = VALID_NAME
                         ElseIf strOldExtLower = ".pfb" AndAlso Not mblnRecentOS Then
                             ' A .pfb that fails to load is not flagged when mblnRecentOS is False.
-                            intNameStatus = 0
+                            intNameStatus = VALID_NAME
                         Else
-                            intNameStatus = 3
+                            intNameStatus = INVALID_FONT
                         End If
                 End Select
             End If
@@ -1599,7 +1599,7 @@ CheckExtension:
                 If strExtension = ".afm" OrElse strExtension = ".inf" OrElse strExtension = ".pfm" Then
                     strFontInfo = strFontInfo & "New font file name:" & vbTab & strNewBase & vbCrLf
                     strFontInfo = strFontInfo & "New font file name source:" & vbTab & strNewBaseSource & vbCrLf
-                    If intNameStatus = 3 Then
+                    If intNameStatus = INVALID_FONT Then
                         strFontInfo &= "This font cannot be installed by the operating system." & vbCrLf
                     End If
                     strFontInfo &= "—————————" & vbCrLf
@@ -1623,7 +1623,7 @@ CheckExtension:
                     strFontInfo = strFontInfo & "New font file name source:" & vbTab & strNewBaseSource & vbCrLf
 
                     ' Inform user that the file cannot be installed by the operating system.
-                    If intNameStatus = 3 Then
+                    If intNameStatus = INVALID_FONT Then
                         If blnMacSpecific Then
                             strFontInfo &= "This Mac-specific font cannot be installed by the operating system." & vbCrLf
                         Else
@@ -1667,12 +1667,12 @@ CheckExtension:
             End If
 
             mstrFontInfo = ""
-            ' Unexpected errors show an error dialog and set status 1 with the exception message.
-            ' The four file errors above only show a warning and set status 2.
+            ' Unexpected errors show an error dialog and set BAD_NAME with the exception message.
+            ' The four file errors above only show a warning and set ERROR_NAME.
             If Err.Number <> 52 AndAlso Err.Number <> 53 AndAlso Err.Number <> 70 AndAlso Err.Number <> 75 Then
                 strTemp = ex.Message & ". " & vbCrLf
                 mstrNewBase = strTemp
-                intNameStatus = 1
+                intNameStatus = BAD_NAME
                 strTemp = strPath
                 ii = strTemp.LastIndexOf("\")
                 If ii >= 0 Then
@@ -1689,7 +1689,7 @@ CheckExtension:
                 strMsg = "Renaming of file """ & strTemp & """ terminated. Error in procedure " & System.Reflection.MethodBase.GetCurrentMethod().Name & "."
                 DisplayWarningMsg(strMsg, strAction)
                 mstrNewBase = strAction
-                intNameStatus = 2
+                intNameStatus = ERROR_NAME
             End If
 
         Finally

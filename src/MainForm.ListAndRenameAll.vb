@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class MainForm
 		Const CROSS_REF_TITLE As String = "Make Cross-Reference List"
 
 		swResults = Nothing
-		If intScope <> 0 Then EnumerateFiles(tvDirs.SelectedNode)
+		If intScope <> SELECTED_FILES Then EnumerateFiles(tvDirs.SelectedNode)
 
 		' If no files then nothing to do
 		If lstFiles.Items.Count <= 0 Then
@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class MainForm
 
 		' Construct cross reference file in preparation for listing renamed files
 		Try
-			LogDetails(4, intScope, tvDirs.SelectedNode.FullPath, OptionsForm.gstrCopyPath, lstFiles.Items.Count)
+			LogDetails(LIST_ALL, intScope, tvDirs.SelectedNode.FullPath, OptionsForm.gstrCopyPath, lstFiles.Items.Count)
 			' blnHaveWriteAccess is set only after the file opens, so Finally never flushes a
 			' writer that was never created.
 			swResults = File.CreateText(mstrXrefPath)
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class MainForm
 			swResults.Write("<BODY><CENTER><H3>Font Cross-Reference for Folder <BR>" & _
 			   mstrOldDir.Substring(0, mstrOldDir.Length - 1))
 			If mstrOldDir.Length = 3 Then swResults.Write("\")
-			If intScope = 0 Then swResults.Write(" (Selected Files)")
+			If intScope = SELECTED_FILES Then swResults.Write(" (Selected Files)")
 			swResults.WriteLine("</H3></CENTER>")
 			swResults.WriteLine( _
 			   "<TABLE WIDTH=""100%"" BORDER=""1""><TR><TD WIDTH=""50%""><CENTER>New Font Name</CENTER></TD>" & _
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class MainForm
 
 				' Initialize progress bar
 				strNewName = CROSS_REF_TITLE
-				If intScope = 0 Then strNewName &= " (Selected Files)"
+				If intScope = SELECTED_FILES Then strNewName &= " (Selected Files)"
 				StatusForm.Text = strNewName
 				StatusForm.lblStatus.Text = "Folder: " & AbbrevDir(tvDirs.SelectedNode.FullPath)
 				StatusForm.Refresh()
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class MainForm
 
 			' Create output file
 			For iFileIndex = 0 To iFile
-				If intScope = 1 OrElse lstFiles.GetSelected(iFileIndex) = True Then
+				If intScope = ALL_FILES OrElse lstFiles.GetSelected(iFileIndex) = True Then
 					strListEntry = lstFiles.Items(iFileIndex).ToString
 
 					' Set current and renamed file names
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class MainForm
 					GetNameInfo(strFileToList, False)
 
 					' New name is based on flag bad name option and goodness of renamed base
-					If OptionsForm.gchkFlagBadOpt = CheckState.Checked AndAlso (mstrNewBase = "" OrElse intNameStatus = 1) Then
+					If OptionsForm.gchkFlagBadOpt = CheckState.Checked AndAlso (mstrNewBase = "" OrElse intNameStatus = BAD_NAME) Then
 						' Files flagged bad or inverted keep their old name on both sides. The
 						' prefix is added only when it is not already there, so labels never
 						' stack.
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class MainForm
 						End If
 
 					' New name is based on flag inverted option and goodness of renamed base
-					ElseIf OptionsForm.gchkFlagInvOpt = CheckState.Checked AndAlso intNameStatus = 3 Then
+					ElseIf OptionsForm.gchkFlagInvOpt = CheckState.Checked AndAlso intNameStatus = INVALID_FONT Then
 
 						' Already labeled inverted? Then don't need to give label again
 						If mstrOldBase.Length >= 5 AndAlso mstrOldBase.Substring(0, 5) = "(INV)" Then
@@ -251,8 +251,8 @@ Partial Friend NotInheritable Class MainForm
 
 	' Arguments:
 	' intRenameOpt = 0 ==> Rename files
-	' intRenameOpt = 1 ==> Make copies of files
-	' intRenameOpt = 2 ==> Revert to old names
+	' intRenameOpt = 1 ==> Move files
+	' intRenameOpt = 2 ==> Copy files
 	' intScope = 0 ==> Rename only selected files, based on their entries in listbox marked as selected.
 	' intScope = 1 ==> Rename all files in directory listing.
 	Private Sub RenameAll(ByVal intRenameOpt As Integer, ByVal intScope As Integer)
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class MainForm
 		mblnSecondPass = False
 
 		Try
-			If intScope <> 0 Then EnumerateFiles(tvDirs.SelectedNode)
+			If intScope <> SELECTED_FILES Then EnumerateFiles(tvDirs.SelectedNode)
 			LogDetails(intRenameOpt, intScope, tvDirs.SelectedNode.FullPath, OptionsForm.gstrCopyPath, lstFiles.Items.Count)
 
 			' Make primary pass renaming all files in directory or otherwise indicated
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class MainForm
 			' If <Enter> or <Shift-Enter> and Duplicate names encountered, do second pass
 			' Reason is that new file names generated when Duplicate encountered, so retain
 			' list of original file names and once encountered call self.
-			If mblnDupFound AndAlso intRenameOpt = 0 AndAlso intScope <> 0 Then
+			If mblnDupFound AndAlso intRenameOpt = RENAME_IN_PLACE AndAlso intScope <> SELECTED_FILES Then
 				' Set before the second call so RenameAllLoop can tell which pass it is on.
 				mblnSecondPass = True
 				RenameAllLoop(intRenameOpt, intScope)

@@ -84,8 +84,8 @@ Partial Friend NotInheritable Class MainForm
             ActualGraphic = Me.CreateGraphics
             ' The base size is 550 x 500 at 120 DPI and scales with the screen. At 96 DPI this
             ' gives 550*96/120 = 440 high and 500*96/120 = 400 wide.
-            DEFAULT_HEIGHT = CInt((550! * ActualGraphic.DpiY) / 120)
-            DEFAULT_WIDTH = CInt((500! * ActualGraphic.DpiX) / 120)
+            DEFAULT_HEIGHT = CInt((MY_DEFAULT_HEIGHT * ActualGraphic.DpiY) / MY_DPI)
+            DEFAULT_WIDTH = CInt((MY_DEFAULT_WIDTH * ActualGraphic.DpiX) / MY_DPI)
             ActualGraphic.Dispose()
 
             ' Get all settings first - requires OptionsForm
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class MainForm
                 mblnRelPath = False
             End If
 
-            For i = 1 To 4
+            For i = 1 To MAX_MRU
                 mstrMRU(i) = GetSetting(My.Application.Info.Title, "Settings", "MRU" & CStr(i), "")
             Next i
             ' Only slots 1 to 4 come from the registry, and slot 5 always starts empty.
@@ -284,10 +284,10 @@ Partial Friend NotInheritable Class MainForm
             strFName = GetSetting(appName:=My.Application.Info.Title, section:="Settings", _
                             key:="FontName", [default]:=DEFAULT_FONTNAME)
             cFSize = CInt(GetSetting(appName:=My.Application.Info.Title, section:="Settings", _
-                           key:="FontSize", [default]:=8))
+                           key:="FontSize", [default]:=DEFAULT_FONTSIZE))
             ' The style is stored as the numeric FontStyle value, with Regular as the default.
             eFStyle = CType(GetSetting(appName:=My.Application.Info.Title, section:="Settings", _
-                               key:="FontStyle", [default]:=FontStyle.Regular), FontStyle)
+                               key:="FontStyle", [default]:=DEFAULT_FONTSTYLE), FontStyle)
             cFont = New Font(strFName, cFSize, eFStyle)
             cForeARGB = CInt(GetSetting(appName:=My.Application.Info.Title, section:="Settings", _
                                key:="ForeARGB", [default]:=DEFAULT_FORECOLOR))

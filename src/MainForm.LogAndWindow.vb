@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
     ''' <summary>
     ''' Fills the lookup tables in place. The arrays must already be dimensioned to at least
-    ''' strT1Ext(6), strNameID(UB_NAMEID), mlid(UB_MLID) and wlid(UB_WLID), or the first
+    ''' strT1Ext(UB_T1EXT), strNameID(UB_NAMEID), mlid(UB_MLID) and wlid(UB_WLID), or the first
     ''' out-of-range assignment throws.
     ''' </summary>
     Private Sub PopulateArrays()

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class MainForm
                 ' strT1Ext. Only the first of these must exist, and later ones that are missing
                 ' are passed over. Any other file is tried only with its own extension, and the
                 ' loop is left after one pass.
-                For i As Integer = 0 To 6
+                For i As Integer = 0 To UB_T1EXT
                     If bIsPFB = True Then
                         sNameExt = strT1Ext(i)
                     End If
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class MainForm
             ' an 800-pixel form give Left = 560.
             Me.Left = (SystemInformation.WorkingArea.Width - Me.Width) \ 2
             Me.Top = (SystemInformation.WorkingArea.Height - Me.Height) \ 2
-            fontDefault = New Drawing.Font(DEFAULT_FONTNAME, 8, Drawing.FontStyle.Regular)
+            fontDefault = New Drawing.Font(DEFAULT_FONTNAME, DEFAULT_FONTSIZE, DEFAULT_FONTSTYLE)
             SetTextAndColors(fontDefault, tvDirs.ForeColor.ToArgb, tvDirs.BackColor.ToArgb)
             SetTabStops()
             mnuMain.Visible = True
@@ -550,67 +550,67 @@ Partial Friend NotInheritable Class MainForm
         UpdateMRU(tvDirs.SelectedNode.FullPath)
         ' RenameAll's first argument is 0, 1 or 2 from the rename, move and copy handlers. The
         ' second is 1 from folder commands and 0 from selection commands.
-        RenameAll(0, 1)
+        RenameAll(RENAME_IN_PLACE, ALL_FILES)
     End Sub
 
     Private Sub mnuFolderMoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFolderMoveAll.Click, cmnuDirFolderMoveAll.Click, tbtnFolderMoveAll.Click
         tbtnFolderMoveAll.Enabled = False
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        RenameAll(1, 1)
+        RenameAll(MOVE_AND_RENAME, ALL_FILES)
     End Sub
 
     Private Sub mnuFolderCopyAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFolderCopyAll.Click, cmnuDirFolderCopyAll.Click, tbtnFolderCopyAll.Click
         tbtnFolderCopyAll.Enabled = False
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        RenameAll(2, 1)
+        RenameAll(COPY_AND_RENAME, ALL_FILES)
     End Sub
 
     Private Sub mnuFolderListAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFolderListAll.Click, cmnuDirFolderListAll.Click, tbFolderListAll.Click
         tbFolderListAll.Enabled = False
         UpdateMRU(tvDirs.SelectedNode.FullPath)
         ' ListAll and ValidateAll take the same 1 that the folder commands pass to RenameAll.
-        ListAll(1)
+        ListAll(ALL_FILES)
     End Sub
 
     Private Sub mnuFolderValidateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFolderValidateAll.Click, cmnuDirFolderValidateAll.Click, tbFolderValidateAll.Click
         tbFolderValidateAll.Enabled = False
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        ValidateAll(1)
+        ValidateAll(ALL_FILES)
     End Sub
 
     Private Sub mnuSubRenameAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSubRenameAll.Click, cmnuDirSubRenameAll.Click
         UpdateMRU(tvDirs.SelectedNode.FullPath)
         ' The ProcessSubFolders codes are 0 rename, 1 move, 2 copy, 3 validate and 4 list,
         ' matching these handlers.
-        ProcessSubFolders(0)
+        ProcessSubFolders(RENAME_IN_PLACE)
     End Sub
 
     Private Sub mnuSubMoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSubMoveAll.Click, cmnuDirSubMoveAll.Click
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        ProcessSubFolders(1)
+        ProcessSubFolders(MOVE_AND_RENAME)
     End Sub
 
     Private Sub mnuSubCopyAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSubCopyAll.Click, cmnuDirSubCopyAll.Click
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        ProcessSubFolders(2)
+        ProcessSubFolders(COPY_AND_RENAME)
     End Sub
 
     Private Sub mnuSubValidateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSubValidateAll.Click, cmnuDirSubValidateAll.Click
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        ProcessSubFolders(3)
+        ProcessSubFolders(VALIDATE_ALL)
     End Sub
 
     Private Sub mnuSubListAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSubListAll.Click, cmnuDirSubListAll.Click
         UpdateMRU(tvDirs.SelectedNode.FullPath)
-        ProcessSubFolders(4)
+        ProcessSubFolders(LIST_ALL)
     End Sub
 
     Private Sub mnuSelRename_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelRename.Click, cmnuDirSelRename.Click
-        RenameAll(0, 0)
+        RenameAll(RENAME_IN_PLACE, SELECTED_FILES)
     End Sub
 
     Private Sub mnuSelMove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelMove.Click, cmnuDirSelMove.Click
-        RenameAll(1, 0)
+        RenameAll(MOVE_AND_RENAME, SELECTED_FILES)
     End Sub
 
 End Class

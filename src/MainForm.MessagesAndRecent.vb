@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class MainForm
 
         If strDir <> mstrMRU(1) AndAlso strDir <> "" Then
             'shift entries down if not already first
-            For j = 4 To 1 Step -1
+            For j = MAX_MRU To 1 Step -1
                 ' Walking down from 4 moves each entry one slot lower, except a case-insensitive
                 ' match of strDir, which leaves a blank and is then overwritten by the entry above
                 ' it, so a folder never appears twice. Example: A,B,C,D with C chosen gives
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
         'clean up array in case empties in middle
-        For j = 1 To 4
+        For j = 1 To MAX_MRU
             ' Each empty slot pulls up the next non-empty entry below it, searching as far as slot
             ' 5, so holes close one at a time; the example above ends as C,A,B,D with slot 5
             ' empty.
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class MainForm
         Next
 
         'update the menu
-        For j = 1 To 4
+        For j = 1 To MAX_MRU
             Select Case j
                 Case 1
                     If OptionsForm.gchkMRUOpt = CheckState.Checked AndAlso mstrMRU(1) <> "" Then
@@ -329,9 +329,8 @@ Partial Friend NotInheritable Class MainForm
             'get a usable working directory
             'if CDROM, use C: drive, else same as drive being processed
             If di.DriveType = DriveType.CDRom Then
-                ' A CD-ROM cannot be written, so the log goes to the root of C: instead; this name
-                ' must be kept in step with ERRORLOG_FILE.
-                strLogFile = "C:\ErrorLog.txt"
+                ' A CD-ROM cannot be written, so the log goes to the root of C: instead.
+                strLogFile = "C:\" & ERRORLOG_FILE
             Else
                 strLogFile = MakePath(tvDirs.SelectedNode.FullPath, ERRORLOG_FILE)
             End If

@@ -262,12 +262,12 @@ Partial Friend NotInheritable Class MainForm
                     Select Case AscW(strChar)
                         Case 0 To 31, 34, 42, 47, 58, 60, 62, 63, 92, 129, 141, 143, 144, 157, &HFFFFUS
                             ' In validate mode the name is replaced by this message and
-                            ' intNameStatus is set to 1. Callers must check intNameStatus before
+                            ' intNameStatus is set to BAD_NAME. Callers must check intNameStatus before
                             ' using the result as a file name. The steps below still run on the
                             ' message text.
                             strFile = "Internal file name contains invalid character(s)." & vbNewLine & _
                                     "Suggested action: Allow Invalid Character Conversion or Rename file manually."
-                            intNameStatus = 1
+                            intNameStatus = BAD_NAME
                             Exit For
                     End Select
                 Next intChar

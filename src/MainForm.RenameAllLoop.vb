@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class MainForm
       mintStats(l) = 0    ' Zero number of files renamed
       mintDupes(l) = 0    ' Zero number of duplicate file names
       l += 1
-    Loop Until l > 6
+    Loop Until l > UB_STATS
     '  Number of files in renaming process
     i = Math.Max(1, lstFiles.Items.Count - 1)  ' Prevent possible divide by zero
 
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class MainForm
       If Not mstrOldDir.EndsWith("\") Then mstrOldDir = mstrOldDir & "\"
       mstrNewDir = mstrOldDir   ' It's initialized once here instead of being set on each iteration
       ' Change mstrNewDir if a copy or move is to be performed
-      If Not intRenameOpt = 0 Then
+      If Not intRenameOpt = RENAME_IN_PLACE Then
         If mblnRelPath = True Then   ' Then use a relative copy path that appends to selected folder
           ' A relative copy path would resolve under the selected folder on the disc, so it is
           ' refused before anything is created.
@@ -190,16 +190,16 @@ Partial Friend NotInheritable Class MainForm
           If mblnTexture = True Then StatusForm.btnStop.BackgroundImage = My.Resources.Button98x37
           StatusForm.Show(Me)   ' Dlg always on top of main form
         End If
-        If intRenameOpt = 0 Then
+        If intRenameOpt = RENAME_IN_PLACE Then
           strNow = "Rename In Place"
-        ElseIf intRenameOpt = 2 Then
+        ElseIf intRenameOpt = COPY_AND_RENAME Then
           strNow = "Copy and Rename"
-        ElseIf intRenameOpt = 1 Then
+        ElseIf intRenameOpt = MOVE_AND_RENAME Then
           strNow = "Move and Rename"
         Else
           strNow = "Error"
         End If
-        If intScope = 1 Then
+        If intScope = ALL_FILES Then
           strNow = strNow & " (All Files)"
         Else
           strNow = strNow & " (Selected Files)"
@@ -230,7 +230,7 @@ Partial Friend NotInheritable Class MainForm
 
     For j = 0 To lstFiles.Items.Count - 1
       Try
-        If intScope = 0 Then   ' Rename selected files
+        If intScope = SELECTED_FILES Then   ' Rename selected files
           If lstFiles.GetSelected(j) = False Then GoTo NextIteration
         End If
         strOldFile = lstFiles.Items.Item(j).ToString    ' Including extension
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class MainForm
           If l = -1 Then GoTo NextIteration
           strNow = mstrOldBase.Substring(l + 1, mstrOldBase.Length - l - 2)
           If Val(strNow) = 0 Then GoTo NextIteration   ' Use VB's more generous Val function
-          If Val(strNow) > 9999 Then GoTo NextIteration
+          If Val(strNow) > MAX_DUP_FILES Then GoTo NextIteration
         End If
 
 
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class MainForm
           ' An empty new name or status 1 means the font could not be named. With the flag option
           ' it is renamed "(BAD)" plus the old base, unless that prefix is already there, so a
           ' rerun never doubles it.
-          If mstrNewBase = "" Or intNameStatus = 1 Then
+          If mstrNewBase = "" Or intNameStatus = BAD_NAME Then
             If mstrOldBase.Length >= 5 Then
               If mstrOldBase.Substring(0, 5) = "(BAD)" Then
                 mstrNewBase = mstrOldBase   '  Already tagged as BAD
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class MainForm
             mstrNewExt = mstrOldExt     ' We have to do this manually only for really bad names
             ' Status 0 lets the tagged file go through RenameIt. The jump to LogIt keeps the (INV)
             ' prefix from being added.
-            intNameStatus = 0
+            intNameStatus = VALID_NAME
             If mstrOldBase.Length >= 5 Then
               If mstrOldBase.Contains("(INV)") Then ' A bad file loses its (INV) tags
                 mstrNewBase = mstrNewBase.Replace("(INV)", "")
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class MainForm
 
         ' Flag Invalid option to prepend an (INV) on fonts that have potential validation warnings
         If OptionsForm.gchkFlagInvOpt = CheckState.Checked Then
-          If intNameStatus = 3 Then
+          If intNameStatus = INVALID_FONT Then
             mstrNewBase = "(INV)" & mstrNewBase
           End If
         End If
@@ -294,13 +294,13 @@ Partial Friend NotInheritable Class MainForm
 LogIt:
         ' Status 2 is treated the same as 1, so the checks below skip the font rename and count it
         ' as unable to process.
-        If intNameStatus = 2 Then intNameStatus = 1
+        If intNameStatus = ERROR_NAME Then intNameStatus = BAD_NAME
         '  That was just a way to be sure the status was 1 at this point
         strNow = mstrOldDir & mstrOldBase   ' Use strNow again
         ' The extension is compared in lower case, so ".TTF" and ".ttf" take the same branch.
         strT = mstrNewExt.ToLower(System.Globalization.CultureInfo.InvariantCulture)
         ' Rename font file passing name components, and update log file if necessary.
-        If mstrNewBase = "" Or intNameStatus = 1 Then GoTo RenameAppExtFiles   ' We know we do
+        If mstrNewBase = "" Or intNameStatus = BAD_NAME Then GoTo RenameAppExtFiles   ' We know we do
         ' not call this if there is a validation error
 
         If strT = ".ttf" Then
@@ -395,7 +395,7 @@ RenameAppExtFiles:
         End If
 
         ' Count files that could not be processed
-        If mstrNewBase = "" Or intNameStatus = 1 Then
+        If mstrNewBase = "" Or intNameStatus = BAD_NAME Then
           If blnLog = True Then
             wLog.WriteLine("Unable to process " & mstrOldDir & mstrOldBase & mstrOldExt & ".")
             ' This count is kept only while a log is open, since only the log summary reports it.
@@ -460,7 +460,7 @@ NextIteration:
     Try
       If blnLog Then
         ' Keeping column spacing when numbers get large takes some work
-        For j = 0 To 6
+        For j = 0 To UB_STATS
           ' "###,###" prints zero as blank, but zero categories are never written. Padding to 7
           ' keeps columns aligned up to 9,999,999; for example 1234 becomes "  1,234".
           strNow = Format(mintStats(j), "###,###")
@@ -508,7 +508,7 @@ NextIteration:
         ' The stopwatch keeps running, so a following second pass reports the time of both passes.
         If mblnSecondPass = False Then
           If mblnDupFound = True Then
-            If intRenameOpt = 0 Then
+            If intRenameOpt = RENAME_IN_PLACE Then
               GoTo ExitDup
             End If
           End If

@@ -57,7 +57,7 @@ Partial Friend Class MainForm
                 Do
                     'Set up overall case-block for the different options
                     Select Case intRenameOpt
-                        Case 0   'This option will actually rename a file within the same directory.
+                        Case RENAME_IN_PLACE   'This option will actually rename a file within the same directory.
 
                             'Trivial rename - 
                             If strOldFullName = strNewFullName Then
@@ -110,7 +110,7 @@ Partial Friend Class MainForm
                                 If intDupesSeq > 0 Then mintDupes(2) += 1
                             End If
 
-                        Case 1
+                        Case MOVE_AND_RENAME
 
                             If Not My.Computer.FileSystem.FileExists(strOldFullName) Then
                                 If logopen Then
@@ -145,7 +145,7 @@ Partial Friend Class MainForm
                                 End If
                             End If
 
-                        Case 2
+                        Case COPY_AND_RENAME
 
                             If Not My.Computer.FileSystem.FileExists(strOldFullName) Then
                                 If logopen Then

@@ -7,14 +7,14 @@ Partial Friend NotInheritable Class MainForm
 	''' <summary>
 	''' Bounds are upper indexes, so strNameID(22) holds 23 entries, indexes 0 to 22.
 	''' </summary>
-	Dim strNameID(22) As String
-	Dim mlid(150) As MacLanguageID
-	Dim wlid(133) As WinLanguageID
-	Dim strT1Ext(6) As String
-	Dim mintStats(6) As Integer
-	Dim mintDupes(6) As Integer
+	Dim strNameID(UB_NAMEID) As String
+	Dim mlid(UB_MLID) As MacLanguageID
+	Dim wlid(UB_WLID) As WinLanguageID
+	Dim strT1Ext(UB_T1EXT) As String
+	Dim mintStats(UB_STATS) As Integer
+	Dim mintDupes(UB_STATS) As Integer
 	Dim mstrMRU(5) As String
-	Dim tlog(1000) As TransactionLog
+	Dim tlog(UB_TLOG) As TransactionLog
 	''' <summary>
 	''' The Mac constants below reuse these same Windows code-page numbers.
 	''' </summary>

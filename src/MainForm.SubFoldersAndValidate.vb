@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class MainForm
             '
             ' Display initialization status form.
             '
-            LogDetails(intRenameOpt, 2, tvDirs.SelectedNode.FullPath, OptionsForm.gstrCopyPath, 0)
+            LogDetails(intRenameOpt, ALL_SUBFOLDERS, tvDirs.SelectedNode.FullPath, OptionsForm.gstrCopyPath, 0)
             StatusForm.Left = cStatusLeft
             StatusForm.Top = cStatusTop
             If mblnTexture Then
@@ -143,19 +143,17 @@ Partial Friend NotInheritable Class MainForm
             strActive = ""
             For Each strCurrentFolder In lstFolderList
                 RefreshFolderTree(strCurrentFolder)
-                ' Options 0 to 2 rename in different modes, 3 validates and 4 lists; scope 1 means
-                ' all files in the folder.
                 Select Case intRenameOpt
-                    Case 0
-                        RenameAll(0, 1)
-                    Case 1
-                        RenameAll(1, 1)
-                    Case 2
-                        RenameAll(2, 1)
-                    Case 3
-                        ValidateAll(1)
-                    Case 4
-                        ListAll(1)
+                    Case RENAME_IN_PLACE
+                        RenameAll(RENAME_IN_PLACE, ALL_FILES)
+                    Case MOVE_AND_RENAME
+                        RenameAll(MOVE_AND_RENAME, ALL_FILES)
+                    Case COPY_AND_RENAME
+                        RenameAll(COPY_AND_RENAME, ALL_FILES)
+                    Case VALIDATE_ALL
+                        ValidateAll(ALL_FILES)
+                    Case LIST_ALL
+                        ListAll(ALL_FILES)
                 End Select
                 If StatusForm.gblnStop = True Then
                     Return
@@ -226,7 +224,7 @@ Partial Friend NotInheritable Class MainForm
         '
         ' Build the file list unless only selected files are processed.
         '
-        If intScope <> 0 Then
+        If intScope <> SELECTED_FILES Then
             EnumerateFiles(tvDirs.SelectedNode)
         End If
         ' An empty list returns before counters are reset or a log is opened.
@@ -236,7 +234,7 @@ Partial Friend NotInheritable Class MainForm
         '
         ' Initialize statistics array
         '
-        For intCtr = 0 To 6
+        For intCtr = 0 To UB_STATS
             mintStats(intCtr) = 0
         Next intCtr
         ' Progress maximum is the last list index; at least 1, so a single file still gives a
@@ -306,7 +304,7 @@ Partial Friend NotInheritable Class MainForm
                 StatusForm.Show(Me)
             End If
             strTitle = "Validate"
-            If intScope = 1 Then
+            If intScope = ALL_FILES Then
                 strTitle += " (All Files)"
             Else
                 strTitle += " (Selected Files)"
@@ -337,7 +335,7 @@ Partial Friend NotInheritable Class MainForm
         '
         For intCtr = 0 To lstFiles.Items.Count - 1
             Try
-                If intScope = 0 Then
+                If intScope = SELECTED_FILES Then
                     If (Not lstFiles.GetSelected(intCtr)) Then
                         Continue For
                     End If
@@ -389,7 +387,7 @@ Partial Friend NotInheritable Class MainForm
                     ' A Type 1 font is checked under each of the seven extensions in strT1Ext,
                     ' entry 0 with no existence check and the others only if present. Any other
                     ' type makes one pass with its own extension.
-                    For intExt = 0 To 6
+                    For intExt = 0 To UB_T1EXT
                         If blnT1 Then
                             mstrNewExt = strT1Ext(intExt)
                         Else
@@ -479,7 +477,7 @@ Partial Friend NotInheritable Class MainForm
             End Try
         Next intCtr
         Try
-            For intIntv = 0 To 6
+            For intIntv = 0 To UB_STATS
                 ' "###,###" formats zero as an empty string; zero counts are never printed below.
                 ' PadLeft right-aligns the counts to 7 characters.
                 strTitle = Format(mintStats(intIntv), "###,###")

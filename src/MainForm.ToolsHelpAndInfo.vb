@@ -25,21 +25,21 @@ Partial Friend NotInheritable Class MainForm
 #Region "Private Sub mnuSelCopy_Click"
 	Private Sub mnuSelCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelCopy.Click, cmnuDirSelCopy.Click
 		' copy files, essentially renaming them using the extension as the base name
-		RenameAll(2, 0)
+		RenameAll(COPY_AND_RENAME, SELECTED_FILES)
 	End Sub
 #End Region
 
 #Region "Private Sub mnuSelValidate_Click"
 	Private Sub mnuSelValidate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelValidate.Click, cmnuDirSelValidate.Click
 		' validate file names while in preview mode
-		ValidateAll(0)
+		ValidateAll(SELECTED_FILES)
 	End Sub
 #End Region
 
 #Region "Private Sub mnuSelList_Click"
 	Private Sub mnuSelList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelList.Click, cmnuDirSelList.Click
 		' list new file names
-		ListAll(0)
+		ListAll(SELECTED_FILES)
 	End Sub
 #End Region
 
@@ -668,19 +668,19 @@ Partial Friend NotInheritable Class MainForm
 					GetNameInfo(strZ, True)
 
 					' redo err condition if necessary
-					If intNameStatus = 2 Then
-						intNameStatus = 1
+					If intNameStatus = ERROR_NAME Then
+						intNameStatus = BAD_NAME
 					End If
 
 					' The selection is cleared first: Mono's TextBox fails when text that is all
 					' selected is replaced.
 					txtFontNameInfo.SelectionLength = 0
 					' show font info if name found and no error occurred
-					If mstrNewBase <> "" AndAlso intNameStatus <> 1 Then
+					If mstrNewBase <> "" AndAlso intNameStatus <> BAD_NAME Then
 						txtFontNameInfo.Text = mstrFontInfo
 					Else
 						strY = "Unable to process " & strZ & "." & vbCrLf
-						If intNameStatus = 1 Then
+						If intNameStatus = BAD_NAME Then
 							strY &= mstrNewBase
 						Else
 							strY &= "Unknown or invalid file format."
