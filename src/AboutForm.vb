@@ -1,8 +1,6 @@
 Friend NotInheritable Class AboutForm
 	Inherits System.Windows.Forms.Form
 
-	Friend Const suffix As String = " "
-
 	Private intFloor As Integer 'Bounding surface
 	Private intSpeed As Integer 'Current speed of icon
 	Private Const intGrav As Integer = 1 'Gravity for first bounce
@@ -54,7 +52,7 @@ Friend NotInheritable Class AboutForm
     Private Sub tmrBounce_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrBounce.Tick
 
         ' Gravity adds 1 pixel per tick, and the timer ticks every 25 ms.
-        intSpeed = intSpeed + 1
+        intSpeed = intSpeed + intGrav
         picIcon.Top = picIcon.Top + intSpeed
 
         If picIcon.Height + picIcon.Top >= intFloor Then

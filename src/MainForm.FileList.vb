@@ -101,7 +101,7 @@ Partial Friend Class MainForm
         End If
 
         tvDirs.SelectedNode.EnsureVisible()
-        ClearFontInfoTtextBox()
+        ClearFontInfoTextBox()
         UpdateStatus()
 
     End Sub
@@ -267,7 +267,7 @@ Partial Friend Class MainForm
         If Me.Visible Then
             EnumerateFiles(tvDirs.SelectedNode)
         End If
-        ClearFontInfoTtextBox()
+        ClearFontInfoTextBox()
         UpdateStatus()
 
     End Sub
@@ -387,7 +387,7 @@ Partial Friend Class MainForm
         ' intFiles is Static, so it keeps the last focused index between calls. The info box is
         ' cleared only when that index changes, not on every change to a multi-selection.
         If intFiles <> lstFiles.SelectedIndex Then
-            ClearFontInfoTtextBox()
+            ClearFontInfoTextBox()
             intFiles = lstFiles.SelectedIndex
         End If
 

@@ -289,15 +289,15 @@ Partial Friend NotInheritable Class MainForm
     Private Sub IncreaseFontSize()
         'make sure that the font size is not at the maximum of 14pt
 
-        Dim intFontSize As Single
+        Dim sngFontSize As Single
         Dim fntNew As Font
 
         ' The size is read from the tree but the family from the file list. The size moves in 1
         ' point steps between 7 and 14.
-        intFontSize = tvDirs.Font.Size
-        If intFontSize >= 14 Then Exit Sub
-        intFontSize += 1
-        fntNew = New Font(lstFiles.Font.FontFamily, intFontSize, FontStyle.Regular)
+        sngFontSize = tvDirs.Font.Size
+        If sngFontSize >= 14 Then Exit Sub
+        sngFontSize += 1
+        fntNew = New Font(lstFiles.Font.FontFamily, sngFontSize, FontStyle.Regular)
 
         SetTextAndColors(fntNew, tvDirs.ForeColor.ToArgb, tvDirs.BackColor.ToArgb)
         ' The value saved is read back from the tree after SetTextAndColors, so it records
@@ -309,20 +309,20 @@ Partial Friend NotInheritable Class MainForm
     Private Sub DecreaseFontSize()
         'make sure that the font size does not go below the minimum of 7pt
 
-        Dim intFontSize As Single
+        Dim sngFontSize As Single
         Dim fntNew As Font
 
-        intFontSize = tvDirs.Font.Size
-        If intFontSize <= 7 Then Exit Sub
-        intFontSize -= 1
-        fntNew = New Font(lstFiles.Font.FontFamily, intFontSize, FontStyle.Regular)
+        sngFontSize = tvDirs.Font.Size
+        If sngFontSize <= 7 Then Exit Sub
+        sngFontSize -= 1
+        fntNew = New Font(lstFiles.Font.FontFamily, sngFontSize, FontStyle.Regular)
 
         SetTextAndColors(fntNew, tvDirs.ForeColor.ToArgb, tvDirs.BackColor.ToArgb)
         SaveSetting(My.Application.Info.Title, _
             "Settings", "FontSize", CStr(tvDirs.Font.Size))
     End Sub
 
-    Private Sub spcH_SplitterMoved(ByVal sender As System.Object, _
+    Private Sub splH_SplitterMoved(ByVal sender As System.Object, _
                                    ByVal e As System.Windows.Forms.SplitterEventArgs) _
                                 Handles splH.SplitterMoved
         'update the controls on this form
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub spcV_SplitterMoved(ByVal sender As System.Object, _
+    Private Sub splV_SplitterMoved(ByVal sender As System.Object, _
                            ByVal e As System.Windows.Forms.SplitterEventArgs) _
                         Handles splV.SplitterMoved
         'update the controls on this form
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class MainForm
         'prevent the lstFiles from displaying files in the selected directory when q disc has
         'not been inserted into a floppy drive.
 
-        Static strNotReadyDrive As String = ""
+        Static strLastPath As String = ""
 
         Dim strFilePath As String
 
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class MainForm
                 e.Node.FirstNode.Text = "\NOTREADY\") Then
             ' The insert-disk message is not repeated when the same drive path was already the
             ' previous selection.
-            If e.Node.FullPath <> strNotReadyDrive Then
+            If e.Node.FullPath <> strLastPath Then
                 MessageBox.Show("Please insert a disk in drive " & e.Node.FullPath, _
                                 Application.ProductName & " Insert Disk", _
                                 MessageBoxButtons.OK, _
@@ -491,15 +491,13 @@ Partial Friend NotInheritable Class MainForm
             ' Expansion is skipped only when the new path is shorter than the previous one and a
             ' prefix of it. For example, moving from C:\Fonts\Sub up to C:\Fonts does not expand
             ' C:\Fonts again.
-            If strFilePath.Length >= strNotReadyDrive.Length OrElse Not strNotReadyDrive.StartsWith(strFilePath) Then
+            If strFilePath.Length >= strLastPath.Length OrElse Not strLastPath.StartsWith(strFilePath) Then
                 e.Node.Expand()
             End If
         End If
-        ' Despite its name, strNotReadyDrive holds the last selected path for every node, not only
-        ' for drives that are not ready.
-        strNotReadyDrive = strFilePath
+        strLastPath = strFilePath
 
-        ClearFontInfoTtextBox()
+        ClearFontInfoTextBox()
         UpdateStatus()
     End Sub
 

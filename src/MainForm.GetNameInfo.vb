@@ -38,8 +38,8 @@ Partial Friend NotInheritable Class MainForm
         Dim uNameCount, uStoragePointer As Integer
         Dim lngOTFHeadTable As Integer
         Dim intNumberOfTables As Integer
-        Dim dtmpA As DateTime
-        Dim ltmpA As Long
+        Dim dtmFontDate As DateTime
+        Dim lngFileTime As Long
         Dim strTempID As String
         Dim intNullPos As Integer
         Dim lngNEHeader, lngResOffset As Integer
@@ -398,24 +398,24 @@ CheckExtension:
                                     FileGet(intFnum, arrOTFFontHeader, 1 + lngOTFHeadTable)
 
                                     ' Mac dates count seconds from 1/1/1904; convert to a Windows file time.
-                                    ltmpA = (lngConvertMacU64(CType(arrOTFFontHeader, OTFFontHeader).created) - 2082844800L) * 10000000L _
+                                    lngFileTime = (lngConvertMacU64(CType(arrOTFFontHeader, OTFFontHeader).created) - 2082844800L) * 10000000L _
                                            + 116444736000000000L
                                     ' Only file times inside this open range go to
                                     ' DateTime.FromFileTime, which returns local time. Values
                                     ' outside it are shown as raw hex instead.
-                                    If ltmpA > 0 AndAlso ltmpA < 216172782113783808L Then
-                                        dtmpA = DateTime.FromFileTime(ltmpA)
-                                        strDateInfo = strDateInfo & "Font created" & vbTab & dtmpA.Date & ", " & dtmpA.ToShortTimeString() & vbCrLf
+                                    If lngFileTime > 0 AndAlso lngFileTime < 216172782113783808L Then
+                                        dtmFontDate = DateTime.FromFileTime(lngFileTime)
+                                        strDateInfo = strDateInfo & "Font created" & vbTab & dtmFontDate.Date & ", " & dtmFontDate.ToShortTimeString() & vbCrLf
                                     Else
                                         strDateInfo = strDateInfo & "Font created date invalid" & vbTab & "0x" & Hex(lngConvertMacU64(CType(arrOTFFontHeader, OTFFontHeader).created)) & vbCrLf
                                     End If
 
                                     ' File modified date
-                                    ltmpA = (lngConvertMacU64(CType(arrOTFFontHeader, OTFFontHeader).modified) - 2082844800L) * 10000000L _
+                                    lngFileTime = (lngConvertMacU64(CType(arrOTFFontHeader, OTFFontHeader).modified) - 2082844800L) * 10000000L _
                                            + 116444736000000000L
-                                    If ltmpA > 0 AndAlso ltmpA < 216172782113783808L Then
-                                        dtmpA = DateTime.FromFileTime(ltmpA)
-                                        strDateInfo = strDateInfo & "Font modified" & vbTab & dtmpA.Date & ", " & dtmpA.ToShortTimeString() & vbCrLf
+                                    If lngFileTime > 0 AndAlso lngFileTime < 216172782113783808L Then
+                                        dtmFontDate = DateTime.FromFileTime(lngFileTime)
+                                        strDateInfo = strDateInfo & "Font modified" & vbTab & dtmFontDate.Date & ", " & dtmFontDate.ToShortTimeString() & vbCrLf
                                     Else
                                         strDateInfo = strDateInfo & "Font modified date invalid" & vbTab & "0x" & Hex(lngConvertMacU64(CType(arrOTFFontHeader, OTFFontHeader).modified)) & vbCrLf
                                     End If

@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class MainForm
             mblnBatchError = False
             stopWatch = New System.Diagnostics.Stopwatch
             mintExitCode = 0
-            mi = 0
+            mintLogCount = 0
 
             ' Starts at indeterminate until a name check sets a real result.
             intNameStatus = UNKNOWN_NAME

@@ -10,18 +10,19 @@ Imports FontRenamer.MainModule
 Partial Friend NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
     Private Sub LogDetails(ByVal intAction As Integer, ByVal intScope As Integer, ByVal strSrc As String, ByVal strDst As String, ByVal intFiles As Integer)
-        ' Once mi passes UB_TLOG, further actions are dropped without notice and mi stays at
-        ' UB_TLOG + 1. The log keeps the earliest entries, not the latest.
-        If mi <= UB_TLOG Then
-            With tlog(mi)
+        ' Once mintLogCount passes UB_TLOG, further actions are dropped without notice and
+        ' mintLogCount stays at UB_TLOG + 1. The log keeps the earliest entries, not the latest.
+        If mintLogCount <= UB_TLOG Then
+            With tlog(mintLogCount)
                 .intAction = intAction
                 .intScope = intScope
                 .strSrc = strSrc
                 .strDst = strDst
                 .intFiles = intFiles
             End With
-            ' mi always points at the next free slot, so it also counts the logged entries.
-            mi = mi + 1
+            ' mintLogCount always points at the next free slot, so it also counts the logged
+            ' entries.
+            mintLogCount = mintLogCount + 1
         End If
     End Sub
     ''' <summary>

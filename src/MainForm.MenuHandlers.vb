@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class MainForm
         ResizeControls()
     End Sub
 
-    Private Sub mnuViewTBCustomize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTBCustomize.Click, mnuToolsTBCustomize.Click
+    Private Sub mnuToolsTBCustomize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTBCustomize.Click, mnuToolsTBCustomize.Click
         Dim nResult As DialogResult
         Dim sbToolbar As New StringBuilder()
         Try

@@ -475,8 +475,8 @@ Partial Friend NotInheritable Class MainForm
             tw.WriteLine("   Reg SystemFile = " & GetSetting(My.Application.Info.Title, "Settings", "SystemFile", "Null"))
             tw.WriteLine()
 
-            ' Only the first mi entries of tlog hold transactions.
-            For j = 0 To mi - 1
+            ' Only the first mintLogCount entries of tlog hold transactions.
+            For j = 0 To mintLogCount - 1
                 tw.WriteLine("Action # " & CStr(j + 1))
                 Select Case tlog(j).intAction
                     Case MainModule.Transaction.Rename
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class MainForm
             Next j
 
             ' Clearing the count after writing keeps these transactions out of later logs.
-            mi = 0
+            mintLogCount = 0
 
             tw.WriteLine(vbCrLf & "***** End of error log *****" & vbCrLf & vbCrLf)
             tw.Flush()

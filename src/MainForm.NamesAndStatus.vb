@@ -25,21 +25,21 @@ Partial Friend NotInheritable Class MainForm
 
         ' Flag 2 is LOAD_LIBRARY_AS_DATAFILE: the file is mapped only so its resources can be
         ' read, and none of its code runs.
-        Dim liblibrary As IntPtr = NativeMethods.LoadLibraryEx(strpath, IntPtr.Zero, 2UI)
-        If liblibrary.Equals(IntPtr.Zero) Then
+        Dim hLibrary As IntPtr = NativeMethods.LoadLibraryEx(strpath, IntPtr.Zero, 2UI)
+        If hLibrary.Equals(IntPtr.Zero) Then
             frd.resError = 1
             Exit Sub
         End If
 
         ' Type 8 is RT_FONT. The callback fills frd one resource at a time and records error codes
         ' 2 to 5.
-        NativeMethods.EnumResourceNames(liblibrary, _
+        NativeMethods.EnumResourceNames(hLibrary, _
                         New IntPtr(8), _
                         New NativeMethods.EnumResNameProcDelegate(AddressOf Me.EnumResNameProc), _
                         IntPtr.Zero)
         ' By this point the callback has copied every value into managed strings, so the module
         ' can be released.
-        NativeMethods.FreeLibrary(liblibrary)
+        NativeMethods.FreeLibrary(hLibrary)
 
         ' This is checked before resError, so a failure on the first resource is also reported as
         ' 6 rather than as the callback's code.
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class MainForm
 
         ' extract font information from each of the font resources
         Try
-            Dim intResNameError, intFIntegerOffset As Integer
+            Dim intByte, intFaceNameOffset As Integer
             Dim strResName, strCopyright, strFaceName As String
             ' Values above &H7FFF are treated as pointers to a Unicode name. Smaller values are
             ' numeric IDs, kept as their decimal text.
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class MainForm
                 Return False
             End If
             ' This allocates resSize + 1 bytes, and the copy fills only the first resSize of them.
-            ReDim ma(CType(resSize, Integer))
+            ReDim mbytFontResource(CType(resSize, Integer))
             Dim resData As IntPtr = NativeMethods.LoadResource(hModule, resInfo)
             If resData.Equals(IntPtr.Zero) Then
                 frd.resError = 4
@@ -113,23 +113,23 @@ Partial Friend NotInheritable Class MainForm
                 frd.resError = 5
                 Return False
             End If
-            Marshal.Copy(lpFontName, ma, 0, CType(resSize, Integer))
+            Marshal.Copy(lpFontName, mbytFontResource, 0, CType(resSize, Integer))
             strCopyright = ""
-            For intResNameError = 6 To 65
-                If ma(intResNameError) = &H0S Then Exit For
-                strCopyright = strCopyright & ChrW(ma(intResNameError))
-            Next intResNameError
+            For intByte = 6 To 65
+                If mbytFontResource(intByte) = &H0S Then Exit For
+                strCopyright = strCopyright & ChrW(mbytFontResource(intByte))
+            Next intByte
             frd.copyright(frd.index) = strCopyright
             strFaceName = ""
             ' Bytes 105 to 107 are read as a little-endian offset to the face name, and byte 108
             ' is ignored. For example, bytes &H20, &H01, &H00 give 256 * 1 + 32 = 288.
-            intFIntegerOffset = 65536 * ma(107) + 256 * ma(106) + ma(105)
+            intFaceNameOffset = 65536 * mbytFontResource(107) + 256 * mbytFontResource(106) + mbytFontResource(105)
             ' The loop is bounded by resSize, so a missing terminator ends the name at the end of
             ' the resource. An offset past the end gives an empty name.
-            For intResNameError = intFIntegerOffset To CType(resSize, Integer) - 1
-                If ma(intResNameError) = 0S Then Exit For
-                strFaceName = strFaceName & ChrW(ma(intResNameError))
-            Next intResNameError
+            For intByte = intFaceNameOffset To CType(resSize, Integer) - 1
+                If mbytFontResource(intByte) = 0S Then Exit For
+                strFaceName = strFaceName & ChrW(mbytFontResource(intByte))
+            Next intByte
             frd.faceName(frd.index) = strFaceName
             frd.index += 1
             ' Returning False ends the enumeration; an index of 21 means all 21 slots are used.

@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Module-level Variables"
 
-    Private d As Integer    ' total number of files counted in statistics
+    Private mintStatsTotal As Integer    ' total number of files counted in statistics
 
 #End Region
 
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class MainForm
             End If
             stopWatch.Reset()
             stopWatch.Start()
-            d = 0
+            mintStatsTotal = 0
             If OptionsForm.gchkLogFileOpt = CheckState.Checked Then
                 If mstrTopLogPath = "" Then
                     If mblnDrvCDROM Then
@@ -485,9 +485,9 @@ Partial Friend NotInheritable Class MainForm
                     strTitle = strTitle.PadLeft(7)
                 End If
                 strStats(intIntv) = strTitle
-                ' d sums every outcome, companion and document files included, so it can exceed
-                ' the number of listed files.
-                d += mintStats(intIntv)
+                ' mintStatsTotal sums every outcome, companion and document files included, so it
+                ' can exceed the number of listed files.
+                mintStatsTotal += mintStats(intIntv)
             Next intIntv
             If blnLogOpen Then
                 swLogFile.WriteLine()
@@ -516,10 +516,10 @@ Partial Friend NotInheritable Class MainForm
                 '
                 ' Overall statistics.
                 '
-                If d = 1 Then
+                If mintStatsTotal = 1 Then
                     strTitle = "1 file processed in "
                 Else
-                    strTitle = Format(d, "###,##0") + " files processed in "
+                    strTitle = Format(mintStatsTotal, "###,##0") + " files processed in "
                 End If
                 If Not timeElapsed = 1 Then
                     strTitle = strTitle + Format(timeElapsed, "##,##0.000") + " seconds"
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class MainForm
                 ' The rate is only shown for runs of at least a second, so a tiny elapsed time
                 ' cannot give a huge figure.
                 If timeElapsed >= 1 Then
-                    strTitle = strTitle + " (" + Format(d / timeElapsed, "#,##0") + " files per second)"
+                    strTitle = strTitle + " (" + Format(mintStatsTotal / timeElapsed, "#,##0") + " files per second)"
                 End If
                 strTitle = strTitle + vbCrLf
                 swLogFile.WriteLine(strTitle)

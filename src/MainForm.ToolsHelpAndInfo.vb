@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class MainForm
 				' filter pattern
 				If mstrNewExt <> "" AndAlso _
 				  OptionsForm.gstrPattern.IndexOf(mstrNewExt) = -1 Then
-					ClearFontInfoTtextBox()
+					ClearFontInfoTextBox()
 				End If
 
 				' update boolean filter test variables
@@ -249,17 +249,17 @@ Partial Friend NotInheritable Class MainForm
 	End Sub
 #End Region
 
-#Region "Private Sub cmnuTextRenameToSel_Click"
-	Private Sub cmnuTextRenameToSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtRenameToSel.Click
+#Region "Private Sub cmnuTxtRenameToSel_Click"
+	Private Sub cmnuTxtRenameToSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtRenameToSel.Click
 		' rename old file to current selection in txtFontNameInfo
 		Dim intCnt As Integer, intI1 As Integer
 
-		Dim intEnd As Integer
-		Dim strI As String
+		Dim intCharCode As Integer
+		Dim strChar As String
 		Dim strPathName As String = ""
 		Dim strOldExt As String, strNewExt As String
 		Dim strOldName As String, strNewName As String
-		Dim strT As String
+		Dim strNewPath As String
 		Dim dlgResult As DialogResult
 		Dim blnT1Font As Boolean
 
@@ -290,13 +290,13 @@ Partial Friend NotInheritable Class MainForm
 			' replace illegal Windows filename characters in base name
 			' with vertical bar
 			For intI1 = 0 To mstrNewBase.Length - 1
-				strI = mstrNewBase.Substring(intI1, 1)
-				intEnd = AscW(strI)
+				strChar = mstrNewBase.Substring(intI1, 1)
+				intCharCode = AscW(strChar)
 				' Codes 0 to 31 always fall through to the replacement below; above 31, only the
 				' listed codes and 65535 are replaced, and every other character is kept. For
 				' example, "Foo:Bold" becomes "Foo|Bold".
-				If intEnd < 0 OrElse intEnd > 31 Then
-					Select Case intEnd
+				If intCharCode < 0 OrElse intCharCode > 31 Then
+					Select Case intCharCode
 						Case 34, 42, 47, 58, 60, 62, 63, 92, 129, 141, 143, 144, 157
 							' these are illegal filename characters
 						Case 65535
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class MainForm
 			End If
 
 			' now try to rename related files with valid extensions
-			For intI1 = 0 To 6
+			For intI1 = 0 To UB_T1EXT
 				If blnT1Font Then
 					strOldExt = strT1Ext(intI1)
 				End If
@@ -380,15 +380,15 @@ Partial Friend NotInheritable Class MainForm
 							' rename if we have valid name
 							' that differs from original name
 							' see if directory ends with backslash;
-							strT = tvDirs.SelectedNode.FullPath
+							strNewPath = tvDirs.SelectedNode.FullPath
 							' A root folder path can already end with a backslash, so one is added
 							' only when it is missing.
-							If Not strT.EndsWith("\") Then
-								strT &= "\"
+							If Not strNewPath.EndsWith("\") Then
+								strNewPath &= "\"
 							End If
-							strT &= strNewName
+							strNewPath &= strNewName
 
-							Rename(strPathName, strT)
+							Rename(strPathName, strNewPath)
 							intCnt += 1
 						End If
 					Case DialogResult.Abort
@@ -601,9 +601,9 @@ Partial Friend NotInheritable Class MainForm
 		' view font names from files with extension specified
 		Dim intI As Integer, intJ As Integer
 
-		Dim strX As String = ""
-		Dim strZ As String
-		Dim strY As String
+		Dim strSelectedPath As String = ""
+		Dim strInfoPath As String
+		Dim strMsg As String
 
 		Try
 			' check selection count to see if we display info for more than one file
@@ -645,15 +645,15 @@ Partial Friend NotInheritable Class MainForm
 					If Not mstrNewDir.EndsWith("\") Then
 						mstrNewDir &= "\"
 					End If
-					strZ = MakePath(mstrNewDir, lstFiles.Items(intI).ToString)
-					strX = strZ
+					strInfoPath = MakePath(mstrNewDir, lstFiles.Items(intI).ToString)
+					strSelectedPath = strInfoPath
 
 					' check to see if we're looking at multiple files with related extensions
 					If strRelatedExt <> "" Then
 						' replace file extension with passed extension
-						intJ = strZ.LastIndexOf(".")
+						intJ = strInfoPath.LastIndexOf(".")
 						If intJ >= 0 Then
-							strZ = strZ.Substring(0, intJ) & strRelatedExt
+							strInfoPath = strInfoPath.Substring(0, intJ) & strRelatedExt
 						End If
 					End If
 
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class MainForm
 					mstrOldExt = lstFiles.Items(intI).ToString.Substring(intJ)
 
 					' get name info
-					GetNameInfo(strZ, True)
+					GetNameInfo(strInfoPath, True)
 
 					' redo err condition if necessary
 					If intNameStatus = ERROR_NAME Then
@@ -679,13 +679,13 @@ Partial Friend NotInheritable Class MainForm
 					If mstrNewBase <> "" AndAlso intNameStatus <> BAD_NAME Then
 						txtFontNameInfo.Text = mstrFontInfo
 					Else
-						strY = "Unable to process " & strZ & "." & vbCrLf
+						strMsg = "Unable to process " & strInfoPath & "." & vbCrLf
 						If intNameStatus = BAD_NAME Then
-							strY &= mstrNewBase
+							strMsg &= mstrNewBase
 						Else
-							strY &= "Unknown or invalid file format."
+							strMsg &= "Unknown or invalid file format."
 						End If
-						txtFontNameInfo.Text = strY
+						txtFontNameInfo.Text = strMsg
 					End If
 					Exit For
 				End If
@@ -703,12 +703,12 @@ Partial Friend NotInheritable Class MainForm
 					cmnuTxtPFM.Enabled = True
 
 					' show related menu items if available
-					intJ = strX.LastIndexOf(".")
+					intJ = strSelectedPath.LastIndexOf(".")
 					If intJ >= 0 Then
-						strX = strX.Substring(0, intJ)
+						strSelectedPath = strSelectedPath.Substring(0, intJ)
 					End If
 
-					If My.Computer.FileSystem.FileExists(strX & ".afm") Then
+					If My.Computer.FileSystem.FileExists(strSelectedPath & ".afm") Then
 						cmnuTxtAFM.Visible = True
 						cmnuTxtPFB.Visible = True
 						cmnuTxtSeparator3.Visible = True
@@ -716,7 +716,7 @@ Partial Friend NotInheritable Class MainForm
 						cmnuTxtAFM.Visible = False
 					End If
 
-					If My.Computer.FileSystem.FileExists(strX & ".inf") Then
+					If My.Computer.FileSystem.FileExists(strSelectedPath & ".inf") Then
 						cmnuTxtINF.Visible = True
 						cmnuTxtPFB.Visible = True
 						cmnuTxtSeparator3.Visible = True
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class MainForm
 						cmnuTxtINF.Visible = False
 					End If
 
-					If My.Computer.FileSystem.FileExists(strX & ".pfa") Then
+					If My.Computer.FileSystem.FileExists(strSelectedPath & ".pfa") Then
 						cmnuTxtPFA.Visible = True
 						cmnuTxtPFB.Visible = True
 						cmnuTxtSeparator3.Visible = True
@@ -732,7 +732,7 @@ Partial Friend NotInheritable Class MainForm
 						cmnuTxtPFA.Visible = False
 					End If
 
-					If My.Computer.FileSystem.FileExists(strX & ".pfm") Then
+					If My.Computer.FileSystem.FileExists(strSelectedPath & ".pfm") Then
 						cmnuTxtPFM.Visible = True
 						cmnuTxtPFB.Visible = True
 						cmnuTxtSeparator3.Visible = True
@@ -762,8 +762,8 @@ Partial Friend NotInheritable Class MainForm
 	End Sub
 #End Region
 
-#Region "Private Sub ClearFontInfoTtextBox"
-	Private Sub ClearFontInfoTtextBox()
+#Region "Private Sub ClearFontInfoTextBox"
+	Private Sub ClearFontInfoTextBox()
 		' clear the font info text box and hide context menu items
 		txtFontNameInfo.Text = ""
 

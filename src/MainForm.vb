@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class MainForm
     ''' <summary>
     ''' This is Nothing until allocated. UBound or Length on it before then throws.
     ''' </summary>
-    Private ma As Byte()
+    Private mbytFontResource As Byte()
     ''' <summary>
     ''' The constants below give the values for this status. UNKNOWN_NAME is the only negative one,
     ''' so a test such as "status &gt;= VALID_NAME" separates unknown from the known outcomes.
@@ -146,5 +146,5 @@ Partial Friend NotInheritable Class MainForm
     ''' Rectangle is a structure, so this starts as Rectangle.Empty rather than Nothing.
     ''' </summary>
     Private dragBox As System.Drawing.Rectangle
-    Private mi As Integer
+    Private mintLogCount As Integer
 End Class

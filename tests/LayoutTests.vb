@@ -9,7 +9,7 @@ Public Class LayoutTests
                  main.mnuViewSSHide.PerformClick()
                  main.mnuViewMenuHide.PerformClick()
                  Assert.False(main.cmnuTBHide.Enabled)
-                 Answering(Sub() Click(main, "mnuViewTBCustomize_Click"),
+                 Answering(Sub() Click(main, "mnuToolsTBCustomize_Click"),
                            Sub(f As Form)
                                Press(f, "btnReset")
                                Press(f, "btnOK")
@@ -39,7 +39,7 @@ Public Class LayoutTests
         Dim hidden As Integer
         OnUI(Sub()
                  hidden = main.tbaToolbar.Items.Cast(Of ToolStripItem).Count(Function(b) Not b.Available)
-                 Answering(Sub() Click(main, "mnuViewTBCustomize_Click"),
+                 Answering(Sub() Click(main, "mnuToolsTBCustomize_Click"),
                            Sub(f As Form)
                                CType(f, CustomizeForm).lstVis.SelectedItem = "Rename All"
                                Press(f, "btnDown")
@@ -64,7 +64,7 @@ Public Class LayoutTests
         Dim main As MainForm = StartMain("Path", NewFolder())
         OnUI(Sub()
                  main.mnuViewTBHide.PerformClick()
-                 Answering(Sub() Click(main, "mnuViewTBCustomize_Click"),
+                 Answering(Sub() Click(main, "mnuToolsTBCustomize_Click"),
                            Sub(f As Form)
                                Dim customize As CustomizeForm = Assert.IsType(Of CustomizeForm)(f)
                                customize.lstVis.SelectedItem = "List All"
