@@ -10,7 +10,7 @@ Imports System.Globalization.CultureInfo
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Methods, declarations, etc...for Friend partial class MainForm"
+#Region "Folder tree and file list"
 
     Private Sub EnumerateFiles(ByVal tnParent As TreeNode)
         ' The trailing backslash turns a drive node such as "C:" into its root "C:\". A bare "C:"
@@ -792,7 +792,7 @@ Partial Friend Class MainForm
             For Each strFile As String In lstFiles.SelectedItems
 
                 'Type 1 fonts may have associated metrics files.
-                If strFile.ToString.ToLower(InvariantCulture).EndsWith(".pfb") Then
+                If strFile.ToLower(InvariantCulture).EndsWith(".pfb") Then
                     blnTYP1 = True
                 Else
                     blnTYP1 = False
@@ -808,8 +808,8 @@ Partial Friend Class MainForm
 
                 ' Splits off the last four characters as the extension. Example: "Foo.pfb" gives
                 ' ".pfb" and "Foo".
-                strExt = strFile.ToString.Substring(strFile.ToString.Length - 4, 4)
-                strNewFile = strFile.ToString.Substring(0, strFile.ToString.Length - 4)
+                strExt = strFile.Substring(strFile.Length - 4, 4)
+                strNewFile = strFile.Substring(0, strFile.Length - 4)
 
                 mstrNewDir = tvDirs.SelectedNode.FullPath
                 If Not mstrNewDir.EndsWith("\") Then mstrNewDir &= "\"
@@ -817,9 +817,9 @@ Partial Friend Class MainForm
                 mstrOldDir = mstrNewDir
 
                 'determine old extension
-                intCount2 = strFile.ToString.LastIndexOf(".")
-                mstrOldBase = strFile.ToString.Substring(0, intCount2)
-                mstrOldExt = strFile.ToString.Substring(intCount2)
+                intCount2 = strFile.LastIndexOf(".")
+                mstrOldBase = strFile.Substring(0, intCount2)
+                mstrOldExt = strFile.Substring(intCount2)
 
                 ' Index 0 is the selected file itself: its name info is read, and if it is missing
                 ' the whole operation stops. Later indexes are associated files, which are simply

@@ -3,7 +3,7 @@ Option Explicit On
 Partial Friend NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Get ExtNameInfo"
+#Region "GetNameInfo"
 
     '************************************************************************
     '*  FUNCTION:   GetNameInfo

@@ -3,23 +3,6 @@ Imports System.IO
 Partial Friend NotInheritable Class MainForm
 	Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-
-#Region " Global data for directory and file names "
-#End Region
-
-#Region " Cross-reference path and batch command "
-
-#End Region
-
-#Region " Indicate processing status "
-#End Region
-
-#Region " Status popup variables  "
-#End Region
-
-#End Region
-
 #Region "Make cross-reference report"
 
 	' Make list of current and renamed file names.  Write results to FontRenamer.htm in the root of the

@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class MainForm
                 Me.lstFiles.BeginUpdate()
             End If
             For Each strFile As String In lstFiles.SelectedItems
-                If strFile.ToString.ToLower(CultureInfo.InvariantCulture).EndsWith(".pfb") Then
+                If strFile.ToLower(CultureInfo.InvariantCulture).EndsWith(".pfb") Then
                     bIsPFB = True
                 Else
                     bIsPFB = False
@@ -37,8 +37,8 @@ Partial Friend NotInheritable Class MainForm
                 End If
                 ' The last four characters are taken as the extension, dot included, so "abc.ttf"
                 ' splits into "abc" and ".ttf". A name shorter than four characters throws here.
-                sNameExt = strFile.ToString.Substring(strFile.ToString.Length - 4, 4)
-                sNewExt = strFile.ToString.Substring(0, strFile.ToString.Length - 4)
+                sNameExt = strFile.Substring(strFile.Length - 4, 4)
+                sNewExt = strFile.Substring(0, strFile.Length - 4)
                 ' For a .pfb file the base name is tried with each of the seven extensions in
                 ' strT1Ext. Only the first of these must exist, and later ones that are missing
                 ' are passed over. Any other file is tried only with its own extension, and the
@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class MainForm
                 tbtnUnicode.ToolTipText = "Switch from Unicode font to standard font"
             Else
                 ' Each value falls back to its default when no setting has been saved yet.
-                sName = CStr(GetSetting(My.Application.Info.Title, "Settings", "FontName", DEFAULT_FONTNAME))
+                sName = GetSetting(My.Application.Info.Title, "Settings", "FontName", DEFAULT_FONTNAME)
                 ' FontSize was saved from a Single, so a stored "9.75" comes back as 10 after
                 ' CInt. The restored font can therefore be slightly larger or smaller than the
                 ' saved one.

@@ -3,12 +3,7 @@ Imports System.IO
 Partial Friend NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Declarations"
-    Private f As Integer
-
-#End Region
-
-#Region "Menu handlers"
+#Region "Delete"
     Private Sub DeleteFile(ByRef strPath As String)
 
         Dim strMsg2 As String

@@ -1,16 +1,8 @@
 Partial Friend NotInheritable Class MainForm
   Inherits System.Windows.Forms.Form
 
-#Region "Windows Form Designer generated code "
-#End Region
-
 #Region "Declarations"
 
-  ' Save the strings that define the old and new file names
-
-  ' Where to put upper left corner of status form so it is off the main form
-
-  Private mintCount As Integer
   Private mintFilesProcessed As Integer   ' Number of files processed, for the log file timing
 
 #End Region

@@ -10,14 +10,6 @@ Partial Friend NotInheritable Class MainForm
 
 #End Region
 
-#Region "Module-level Constants"
-
-#End Region
-
-#Region "Module-level Variable Declarations and Procedures to Initialize Them"
-
-#End Region
-
 #Region "Top-Level Processing Based on Current Selection Only"
 
     Private Sub ProcessSubFolders(ByVal intRenameOpt As Integer)
@@ -45,7 +37,7 @@ Partial Friend NotInheritable Class MainForm
             StatusForm.Left = cStatusLeft
             StatusForm.Top = cStatusTop
             If mblnTexture Then
-                StatusForm.btnStop.BackgroundImage = DirectCast(My.Resources.Button98x37, Image)
+                StatusForm.btnStop.BackgroundImage = My.Resources.Button98x37
             End If
             StatusForm.pbaStatus.Style = ProgressBarStyle.Marquee
             StatusForm.Text = "Building Subfolder List"
@@ -299,7 +291,7 @@ Partial Friend NotInheritable Class MainForm
                 StatusForm.Left = cStatusLeft
                 StatusForm.Top = cStatusTop
                 If mblnTexture Then
-                    StatusForm.btnStop.BackgroundImage = DirectCast(My.Resources.Button98x37, Image)
+                    StatusForm.btnStop.BackgroundImage = My.Resources.Button98x37
                 End If
                 StatusForm.Show(Me)
             End If

@@ -1,49 +1,25 @@
-#Region "Imports statements"
 Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Reflection
-#End Region
 
 Partial Friend NotInheritable Class MainForm
 	Inherits System.Windows.Forms.Form
 
-#Region "Form declarations"
-	' recently obtained names
-
-	' relative path
-
-	' new name status
-
-	' error-testing errors
-
-	' default form width
-
-	' Type 1 font file extensions
-
-#End Region
-
-#Region "Private Sub mnuSelCopy_Click"
 	Private Sub mnuSelCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelCopy.Click, cmnuDirSelCopy.Click
 		' copy files, essentially renaming them using the extension as the base name
 		RenameAll(COPY_AND_RENAME, SELECTED_FILES)
 	End Sub
-#End Region
 
-#Region "Private Sub mnuSelValidate_Click"
 	Private Sub mnuSelValidate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelValidate.Click, cmnuDirSelValidate.Click
 		' validate file names while in preview mode
 		ValidateAll(SELECTED_FILES)
 	End Sub
-#End Region
 
-#Region "Private Sub mnuSelList_Click"
 	Private Sub mnuSelList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelList.Click, cmnuDirSelList.Click
 		' list new file names
 		ListAll(SELECTED_FILES)
 	End Sub
-#End Region
 
-#Region "Private Sub mnuToolsFM_Click"
 	Private Sub mnuToolsFM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuToolsFM.Click, tbtnToolsFM.Click
 		' start the font management program
 		Dim strT As String, strMsg As String
@@ -81,16 +57,12 @@ Partial Friend NotInheritable Class MainForm
 			ShowOptions(5)
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub mnuToolsOptions_Click"
 	Private Sub mnuToolsOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbtnToolsOptions.Click, mnuToolsOptions.Click
 		' show the Options dialog
 		ShowOptions(-1S)
 	End Sub
-#End Region
 
-#Region "Private Sub ShowOptions"
 	Private Sub ShowOptions(ByVal tab As Short)
 		' show the options dialog
 		' Parameters:
@@ -147,9 +119,7 @@ Partial Friend NotInheritable Class MainForm
 			tvDirs.Focus()
 		End If
 	End Sub
-#End Region
 
-#Region "Private Sub ResetFMNames"
 	Private Sub ResetFMNames()
 		' update the font manager name(s) in the menus and toolbar
 		If OptionsForm.gchkFMShowOpt = CheckState.Checked AndAlso _
@@ -169,9 +139,7 @@ Partial Friend NotInheritable Class MainForm
 			  "Start external font management program"
 		End If
 	End Sub
-#End Region
 
-#Region "Private Sub mnuHelpContents_Click"
 	Private Sub mnuHelpContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpContents.Click
 		' initial the help file
 		Dim strT As String
@@ -198,9 +166,7 @@ Partial Friend NotInheritable Class MainForm
 			  MethodInfo.GetCurrentMethod.Name & ".", ex, 1, "", "")
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub mnuHelpIndex_Click"
 	Private Sub mnuHelpIndex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpIndex.Click
 		' initial the help file
 		Dim strT As String
@@ -225,9 +191,7 @@ Partial Friend NotInheritable Class MainForm
 			  MethodInfo.GetCurrentMethod.Name & ".", ex, 1, "", "")
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub mnuHelpErrorLog_Click"
 	Private Sub mnuHelpErrorLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpErrorLog.Click
 		' simulate an error to test error logging procedures
 		Try
@@ -236,9 +200,7 @@ Partial Friend NotInheritable Class MainForm
 			DisplayErrorMsg("User-requested error log", ex, 32, "", "")
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub mnuHelpAbout_Click"
 	Private Sub mnuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpAbout.Click
 		' display the About dialog
 		KeyPreview = False
@@ -247,9 +209,7 @@ Partial Friend NotInheritable Class MainForm
 
 		KeyPreview = True
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtRenameToSel_Click"
 	Private Sub cmnuTxtRenameToSel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtRenameToSel.Click
 		' rename old file to current selection in txtFontNameInfo
 		Dim intCnt As Integer, intI1 As Integer
@@ -444,9 +404,7 @@ Partial Friend NotInheritable Class MainForm
 			RefreshFileList()
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuFilSelectAll_Click"
 	Private Sub cmnuFilSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuFilSelectAll.Click
 		' selects all files in file list box
 		Dim intI As Integer
@@ -458,9 +416,7 @@ Partial Friend NotInheritable Class MainForm
 		Next intI
 		lstFiles.EndUpdate()
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtCopy_Click"
 	Private Sub cmnuTxtCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtCopy.Click
 		' copies the selection in the font information text to the clipboard
 		If txtFontNameInfo.SelectionLength > 0 Then
@@ -470,16 +426,12 @@ Partial Friend NotInheritable Class MainForm
 			Clipboard.SetText(txtFontNameInfo.SelectedText)
 		End If
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtSelectAll_Click"
 	Private Sub cmnuTxtSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtSelectAll.Click
 		' selects all text in font information text box
 		txtFontNameInfo.SelectAll()
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtAFM_Click"
 	''' <summary>
 	''' The item for the extension now shown is disabled and all the others are enabled, so only a
 	''' different related file can be chosen.
@@ -494,9 +446,7 @@ Partial Friend NotInheritable Class MainForm
 
 		ViewFontNameInfo(".afm")
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtINF_Click"
 	Private Sub cmnuTxtINF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtINF.Click
 		' display the font name information from the related .inf file
 		cmnuTxtAFM.Enabled = True
@@ -507,9 +457,7 @@ Partial Friend NotInheritable Class MainForm
 
 		ViewFontNameInfo(".inf")
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtPFA_Click"
 	Private Sub cmnuTxtPFA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtPFA.Click
 		' display the font name information from the related .pfa file
 		cmnuTxtAFM.Enabled = True
@@ -520,9 +468,7 @@ Partial Friend NotInheritable Class MainForm
 
 		ViewFontNameInfo(".pfa")
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuTxtPFM_Click"
 	Private Sub cmnuTxtPFM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTxtPFM.Click
 		' display the font name information from the related .pfm file
 		cmnuTxtAFM.Enabled = True
@@ -533,9 +479,7 @@ Partial Friend NotInheritable Class MainForm
 
 		ViewFontNameInfo(".pfm")
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuDirExpandSelect_Click"
 	Private Sub cmnuDirExpandSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDirExpandSelect.Click
 		If cmnuDirExpandSelect.Checked Then
 			' automatically select and expand subfolders of selected directories
@@ -548,9 +492,7 @@ Partial Friend NotInheritable Class MainForm
 			cmnuDirExpandSelect.Image = My.Resources.ExpandSelect
 		End If
 	End Sub
-#End Region
 
-#Region "Private Sub cmnuDirCollapseAll_Click"
 	Private Sub cmnuDirCollapseAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDirCollapseAll.Click
 		' collapses all subfolders in tree control
 		RefreshFolderTree("")
@@ -558,18 +500,14 @@ Partial Friend NotInheritable Class MainForm
 		tvDirs.SelectedNode = tvDirs.Nodes(0)
 		tvDirs.Nodes(0).Collapse()
 	End Sub
-#End Region
 
-#Region "Private Sub mnuViewHiddenOrSystem_Click"
 	Private Sub mnuViewHiddenOrSystem_Click(ByVal sender As System.Object, _
 	  ByVal e As System.EventArgs) Handles mnuViewHiddenFolders.Click, _
 	   mnuViewSystemFolders.Click, mnuViewHiddenFiles.Click, mnuViewSystemFiles.Click
 		' show or hide hidden and system files and folders
 		RefreshAll()
 	End Sub
-#End Region
 
-#Region "Private Sub ShowBeforeYouBegin"
 	Private Sub ShowBeforeYouBegin()
 		' if the help file is present, open to explain what Font Renamer does 
 		Dim strT As String
@@ -594,9 +532,7 @@ Partial Friend NotInheritable Class MainForm
 			' stifle errors
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub ViewFontNameInfo"
 	Private Sub ViewFontNameInfo(ByVal strRelatedExt As String)
 		' view font names from files with extension specified
 		Dim intI As Integer, intJ As Integer
@@ -760,9 +696,7 @@ Partial Friend NotInheritable Class MainForm
 			  MethodInfo.GetCurrentMethod.Name & ".", ex, 1, "", "")
 		End Try
 	End Sub
-#End Region
 
-#Region "Private Sub ClearFontInfoTextBox"
 	Private Sub ClearFontInfoTextBox()
 		' clear the font info text box and hide context menu items
 		txtFontNameInfo.Text = ""
@@ -774,9 +708,7 @@ Partial Friend NotInheritable Class MainForm
 		cmnuTxtPFB.Visible = False
 		cmnuTxtPFM.Visible = False
 	End Sub
-#End Region
 
-#Region "Private Sub ResizeControls"
 	Private Sub ResizeControls()
 		' Layout is skipped while the window is minimized.
 		If Me.WindowState = FormWindowState.Minimized Then Return
@@ -854,6 +786,5 @@ Partial Friend NotInheritable Class MainForm
 			  MethodInfo.GetCurrentMethod.Name & ".", ex, 1, "", "")
 		End Try
 	End Sub
-#End Region
 
 End Class

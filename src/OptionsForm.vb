@@ -462,7 +462,7 @@ Friend NotInheritable Class OptionsForm
             gblnFamilyNameOpt = False
         End If
         ' Read move and copy path
-        gstrCopyPath = CStr(GetSetting(My.Application.Info.Title, "Settings", "CopyPath", DEFAULT_COPYPATH))
+        gstrCopyPath = GetSetting(My.Application.Info.Title, "Settings", "CopyPath", DEFAULT_COPYPATH)
         ' Read name for quick switch Unicode font for F4
         gstrUnicode = GetSetting(My.Application.Info.Title, "Settings", "Unicode", DEFAULT_UNICODE)
         ' Read info about starting in last path
