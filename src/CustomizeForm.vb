@@ -290,15 +290,15 @@ Friend NotInheritable Class CustomizeForm
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-        Dim hf As String
+        Dim strHelpFile As String
         ' The help file is looked for only beside the executable.
-        hf = MakePath(My.Application.Info.DirectoryPath, "FontRenamer.chm")
-        If Not My.Computer.FileSystem.FileExists(hf) Then
-            MsgBox("The help file, " & hf & ", is mising." & vbCrLf & _
+        strHelpFile = MakePath(My.Application.Info.DirectoryPath, "FontRenamer.chm")
+        If Not My.Computer.FileSystem.FileExists(strHelpFile) Then
+            MsgBox("The help file, " & strHelpFile & ", is mising." & vbCrLf & _
                 "The help file must be in the same folder as the executable file.", MsgBoxStyle.Information)
         Else
             ' Opens the help index at the "Customize Toolbar" keyword.
-            Help.ShowHelp(Me, hf, HelpNavigator.KeywordIndex, "Customize Toolbar")
+            Help.ShowHelp(Me, strHelpFile, HelpNavigator.KeywordIndex, "Customize Toolbar")
         End If
     End Sub
 

@@ -4,9 +4,6 @@ Partial Friend NotInheritable Class MainForm
 	Inherits System.Windows.Forms.Form
 
 	Private frd As FONTResData = New FONTResData
-	''' <summary>
-	''' Bounds are upper indexes, so strNameID(22) holds 23 entries, indexes 0 to 22.
-	''' </summary>
 	Dim strNameID(UB_NAMEID) As String
 	Dim mlid(UB_MLID) As MacLanguageID
 	Dim wlid(UB_WLID) As WinLanguageID

@@ -19,10 +19,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents mnuViewSystemFiles As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tvDirsAlt As System.Windows.Forms.ListBox
 
-    ''' <summary>
-    ''' The fields from here on are not controls and are not laid out by the designer. Strings and
-    ''' arrays start as Nothing, Integers as 0, and Booleans as False until code assigns them.
-    ''' </summary>
     Private mstrOldDir As String
     Private mstrOldBase As String
     Private mstrOldExt As String
@@ -51,21 +47,11 @@ Partial Friend NotInheritable Class MainForm
     Private mblnType1 As Boolean
     Private mblnBitmapped As Boolean
     Private mblnEPS As Boolean
-    ''' <summary>
-    ''' These are plain Integers, so both start at 0 until assigned.
-    ''' </summary>
     Private cStatusLeft As Integer
     Private cStatusTop As Integer
-    ''' <summary>
-    ''' This is Nothing until a Stopwatch is created, and any call on it before then throws
-    ''' NullReferenceException.
-    ''' </summary>
     Private stopWatch As System.Diagnostics.Stopwatch
     Private mintExitCode As Integer
     Private mintMenuHeight As Integer   ' the main menu's height, given back when it shows again
-    ''' <summary>
-    ''' This is Nothing until allocated. UBound or Length on it before then throws.
-    ''' </summary>
     Private mbytFontResource As Byte()
     ''' <summary>
     ''' The constants below give the values for this status. UNKNOWN_NAME is the only negative one,
@@ -77,18 +63,11 @@ Partial Friend NotInheritable Class MainForm
     Private Const BAD_NAME As Integer = 1
     Private Const ERROR_NAME As Integer = 2
     Private Const INVALID_FONT As Integer = 3
-    ''' <summary>
-    ''' In Visual Basic an array dimensioned with an upper bound n has n + 1 elements. Used that
-    ''' way, UB_NAMEID = 22 gives 23 slots, indexed 0 through 22.
-    ''' </summary>
     Private Const UB_NAMEID As Integer = 22
     Private Const UB_MLID As Integer = 150
     Private Const UB_WLID As Integer = 133
     Private Const UB_STATS As Integer = 6
     Private Const UB_T1EXT As Integer = 6
-    ''' <summary>
-    ''' Used as an upper bound in the same way, this gives 1001 entries, indexed 0 through 1000.
-    ''' </summary>
     Private Const UB_TLOG As Integer = 1000
     ''' <summary>
     ''' These three are bare file names with no folder part. The folder they end up in is decided
@@ -142,9 +121,6 @@ Partial Friend NotInheritable Class MainForm
     Private selectionLengthSrc As Integer
     Private Const MAX_MRU As Integer = 4
     Private indexOfItem As Integer
-    ''' <summary>
-    ''' Rectangle is a structure, so this starts as Rectangle.Empty rather than Nothing.
-    ''' </summary>
     Private dragBox As System.Drawing.Rectangle
     Private mintLogCount As Integer
 End Class
