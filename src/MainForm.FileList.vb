@@ -115,7 +115,7 @@ Partial Friend Class MainForm
         '
         Dim tn As System.Windows.Forms.TreeNode
         Dim msg1 As String
-        Dim index1, index2 As Integer
+        Dim intNodeIndex, intSegmentEnd As Integer
         Dim tnc As TreeNodeCollection
         Dim TnSel As TreeNode
 
@@ -219,30 +219,30 @@ Partial Friend Class MainForm
             ' the BeginUpdate above. With an empty path, no node is selected, unless it names the
             ' Unix root.
             If strSelPath = "" AndAlso tvDirs.Nodes.IndexOfKey("") < 0 Then Return
-            index2 = -1
-            index1 = -1
+            intSegmentEnd = -1
+            intNodeIndex = -1
             ' Cleared before reselecting. mnuFile_DropDownOpened reads this flag to disable delete
             ' and rename items.
             mblnDrvCDROM = False
             tnc = tvDirs.Nodes
             TnSel = Nothing
-            ' Walks the tree one path segment at a time. index2 ends at the end of the current
+            ' Walks the tree one path segment at a time. intSegmentEnd ends at the end of the current
             ' segment, so it is below the path length only while more segments follow. Example:
             ' for "c:\fonts" (length 8), "c:" gives -1+1+2 = 2, which is below 8, so that node is
             ' expanded; "fonts" gives 2+1+5 = 8, so the last node is selected but not expanded.
-            For Each _dir As String In strSelPath.Split(New Char() {Chr(92), "/"c})     '92 = "\"
-                index2 += 1 + _dir.Length
+            For Each strSegment As String In strSelPath.Split(New Char() {Chr(92), "/"c})     '92 = "\"
+                intSegmentEnd += 1 + strSegment.Length
                 ' Segments are matched against node Name keys. Drive keys are lowercase, which is
                 ' why the path was lowercased above. An unmatched segment gives -1, Item(-1)
                 ' throws, and the Catch below falls back to the first drive.
-                index1 = tnc.IndexOfKey(_dir)
+                intNodeIndex = tnc.IndexOfKey(strSegment)
 
-                If index2 < strSelPath.Length Then
-                    tnc.Item(index1).Expand()
+                If intSegmentEnd < strSelPath.Length Then
+                    tnc.Item(intNodeIndex).Expand()
                 End If
 
-                TnSel = tnc.Item(index1)
-                tnc = tnc.Item(index1).Nodes
+                TnSel = tnc.Item(intNodeIndex)
+                tnc = tnc.Item(intNodeIndex).Nodes
             Next
 
             tvDirs.SelectedNode = TnSel
@@ -382,13 +382,13 @@ Partial Friend Class MainForm
         '
         'Purpose:   To provide index of selected file.
         '
-        Static intFiles As Integer = -1
+        Static intLastIndex As Integer = -1
 
-        ' intFiles is Static, so it keeps the last focused index between calls. The info box is
+        ' intLastIndex is Static, so it keeps the last focused index between calls. The info box is
         ' cleared only when that index changes, not on every change to a multi-selection.
-        If intFiles <> lstFiles.SelectedIndex Then
+        If intLastIndex <> lstFiles.SelectedIndex Then
             ClearFontInfoTextBox()
-            intFiles = lstFiles.SelectedIndex
+            intLastIndex = lstFiles.SelectedIndex
         End If
 
         UpdateStatus()
@@ -776,15 +776,15 @@ Partial Friend Class MainForm
         'Determine what type of naming needs to be done, 
         'and handle it accordingly.
         '
-        Dim strOldSearchP As String = ""
+        Dim strOldPath As String = ""
         Dim strNewName As String
-        Dim strOldPath As String
-        Dim strNewFile As String
+        Dim strNewPath As String
+        Dim strBaseName As String
         Dim strExt As String
         Dim strMsg1 As String
         Dim strMsg2 As String
         Dim intCount As Integer
-        Dim intResult As DialogResult
+        Dim dlgResult As DialogResult
         Dim intCount2 As Integer
         Dim blnTYP1 As Boolean
 
@@ -809,7 +809,7 @@ Partial Friend Class MainForm
                 ' Splits off the last four characters as the extension. Example: "Foo.pfb" gives
                 ' ".pfb" and "Foo".
                 strExt = strFile.Substring(strFile.Length - 4, 4)
-                strNewFile = strFile.Substring(0, strFile.Length - 4)
+                strBaseName = strFile.Substring(0, strFile.Length - 4)
 
                 mstrNewDir = tvDirs.SelectedNode.FullPath
                 If Not mstrNewDir.EndsWith("\") Then mstrNewDir &= "\"
@@ -831,14 +831,14 @@ Partial Friend Class MainForm
                     End If
                     mstrOldExt = strExt
 
-                    strOldSearchP = MakePath(tvDirs.SelectedNode.FullPath, strNewFile & strExt)
+                    strOldPath = MakePath(tvDirs.SelectedNode.FullPath, strBaseName & strExt)
 
                     'A missing associated file is skipped; a missing selected file is reported.
-                    If Not My.Computer.FileSystem.FileExists(strOldSearchP) Then
+                    If Not My.Computer.FileSystem.FileExists(strOldPath) Then
                         If intCount2 > 0 Then
                             Continue For
                         Else
-                            DisplayFileMissing(strOldSearchP)
+                            DisplayFileMissing(strOldPath)
                             RefreshFileList()
                             RenameForm.Close()
                             Exit Sub
@@ -850,7 +850,7 @@ Partial Friend Class MainForm
                     If intCount2 = 0 Then
                         ' Associated files reuse the base name read from index 0 and only change
                         ' the extension, so every file in the family gets the same new base name.
-                        GetNameInfo(strOldSearchP, True)
+                        GetNameInfo(strOldPath, True)
                     Else
                         mstrNewExt = strExt
                     End If
@@ -866,55 +866,55 @@ Partial Friend Class MainForm
                         ' Example: "Foo" becomes "(BAD)Foo.pfb", while "(BAD)Foo" stays unchanged.
                         ' This check runs before the "(INV)" check, so a bad name is never marked
                         ' invalid.
-                        If strNewFile.Length >= 5 Then
-                            If strNewFile.Substring(0, 5) <> "(BAD)" Then
-                                strNewName = "(BAD)" & strNewFile & strExt
+                        If strBaseName.Length >= 5 Then
+                            If strBaseName.Substring(0, 5) <> "(BAD)" Then
+                                strNewName = "(BAD)" & strBaseName & strExt
                             Else
-                                strNewName = strNewFile & strExt
+                                strNewName = strBaseName & strExt
                             End If
                         Else
-                            strNewName = "(BAD)" & strNewFile & strExt
+                            strNewName = "(BAD)" & strBaseName & strExt
                         End If
                     '=====================Probably invalid names===================
                     ElseIf OptionsForm.gchkFlagInvOpt = CheckState.Checked _
                       AndAlso intNameStatus = INVALID_FONT Then
-                        If strNewFile.Length >= 5 Then
-                            If strNewFile.Substring(0, 5) <> "(INV)" Then
-                                strNewName = "(INV)" & strNewFile & strExt
+                        If strBaseName.Length >= 5 Then
+                            If strBaseName.Substring(0, 5) <> "(INV)" Then
+                                strNewName = "(INV)" & strBaseName & strExt
                             Else
-                                strNewName = strNewFile & strExt
+                                strNewName = strBaseName & strExt
                             End If
                         Else
-                            strNewName = "(INV)" & strNewFile & strExt
+                            strNewName = "(INV)" & strBaseName & strExt
                         End If
                     End If
 
                     'prepare to read changes
-                    RenameForm.gstrOldName = strNewFile & strExt
+                    RenameForm.gstrOldName = strBaseName & strExt
                     RenameForm.gstrNewName = strNewName
 
                     KeyPreview = False      ' this needs to be here
-                    intResult = RenameForm.ShowDialog(Me)
+                    dlgResult = RenameForm.ShowDialog(Me)
                     KeyPreview = True       ' this needs to be here
 
                     ' The dialog may have edited the proposed name, so the value is read back
                     ' after it closes.
                     strNewName = RenameForm.gstrNewName
 
-                    If intResult = DialogResult.Yes Then
+                    If dlgResult = DialogResult.Yes Then
                         If strNewName <> "" Then
                             ' Files are renamed only when the name actually changes. intCount
                             ' counts real renames, so the list is refreshed only when something
                             ' changed.
-                            If strNewName <> strNewFile & strExt Then
-                                strOldPath = tvDirs.SelectedNode.FullPath
-                                If Not strOldPath.EndsWith("\") Then strOldPath &= "\"
-                                strOldPath &= strNewName
-                                Rename(strOldSearchP, strOldPath)
+                            If strNewName <> strBaseName & strExt Then
+                                strNewPath = tvDirs.SelectedNode.FullPath
+                                If Not strNewPath.EndsWith("\") Then strNewPath &= "\"
+                                strNewPath &= strNewName
+                                Rename(strOldPath, strNewPath)
                                 intCount += 1
                             End If
                         End If
-                    ElseIf intResult = DialogResult.Abort Then
+                    ElseIf dlgResult = DialogResult.Abort Then
                         ' Abort stops the whole batch. Files already renamed stay renamed. Results
                         ' other than Yes or Abort skip this file and move on to the next one.
                         If intCount > 0 Then RefreshFileList()  'start over
@@ -934,7 +934,7 @@ Partial Friend Class MainForm
 
         Catch exFNF As IO.FileNotFoundException
             strMsg1 = "Unable to rename file """ _
-                      & strOldSearchP & """."
+                      & strOldPath & """."
             strMsg2 = "Check to see if file was deleted in another process" _
                       & " or is in use by another program."
 
@@ -944,7 +944,7 @@ Partial Friend Class MainForm
 
         Catch exIO As IO.IOException
             strMsg1 = "I/O error while renaming file """ _
-                      & strOldSearchP & """."
+                      & strOldPath & """."
 
             DisplayWarningMsg(strMsg1, "")
             RefreshFileList()
@@ -952,7 +952,7 @@ Partial Friend Class MainForm
 
         Catch exSecur As Security.SecurityException
             strMsg1 = "Unable to rename file """ _
-                      & strOldSearchP & """."
+                      & strOldPath & """."
             strMsg2 = "Make sure you have permission to modify the file " _
                       & "and the file is accessible."
 

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class MainForm
         Dim nResult As DialogResult
         Dim sFilePath As String = ""
         Dim sNameExt As String
-        Dim sNewExt As String
+        Dim sBaseName As String
         Try
             ' The wait cursor and BeginUpdate are used only when no confirmation dialog will
             ' appear. The Finally block repeats the same test so that EndUpdate pairs with
@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class MainForm
                 ' The last four characters are taken as the extension, dot included, so "abc.ttf"
                 ' splits into "abc" and ".ttf". A name shorter than four characters throws here.
                 sNameExt = strFile.Substring(strFile.Length - 4, 4)
-                sNewExt = strFile.Substring(0, strFile.Length - 4)
+                sBaseName = strFile.Substring(0, strFile.Length - 4)
                 ' For a .pfb file the base name is tried with each of the seven extensions in
                 ' strT1Ext. Only the first of these must exist, and later ones that are missing
                 ' are passed over. Any other file is tried only with its own extension, and the
@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class MainForm
                     If bIsPFB = True Then
                         sNameExt = strT1Ext(i)
                     End If
-                    sFilePath = MakePath(tvDirs.SelectedNode.FullPath, sNewExt & sNameExt)
+                    sFilePath = MakePath(tvDirs.SelectedNode.FullPath, sBaseName & sNameExt)
                     If Not My.Computer.FileSystem.FileExists(sFilePath) Then
                         ' A missing first file ends the whole command, including any selected
                         ' files after it. Files already deleted in this run stay deleted.
@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class MainForm
                             nResult = DialogResult.Yes
                         Else
                             ' The dialog shows the name of the file it is asking about.
-                            DeleteForm.gstrOldName = sNewExt & sNameExt
+                            DeleteForm.gstrOldName = sBaseName & sNameExt
                             Me.KeyPreview = False
                             nResult = DeleteForm.ShowDialog(Me)
                             Me.KeyPreview = True
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class MainForm
         SetTabStops()
         ' These values are read back from tvDirs after SetTextAndColors, not taken from the
         ' dialog.
-        SaveSetting(My.Application.Info.Title, "Settings", "FontName", CStr(tvDirs.Font.Name))
+        SaveSetting(My.Application.Info.Title, "Settings", "FontName", tvDirs.Font.Name)
         SaveSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(tvDirs.Font.Size))
         SaveSetting(My.Application.Info.Title, "Settings", "FontStyle", CStr(CInt(tvDirs.Font.Style)))
         SaveSetting(My.Application.Info.Title, "Settings", "ForeARGB", CStr(tvDirs.ForeColor.ToArgb))
@@ -294,8 +294,8 @@ Partial Friend NotInheritable Class MainForm
             If mnuViewTextFontUnicode.Checked = False Then
                 bCheck = False
                 ' The configured name must match an installed family exactly, case included.
-                For Each Font As Drawing.FontFamily In Drawing.FontFamily.Families
-                    If Font.Name = OptionsForm.gstrUnicode Then
+                For Each fntFamily As Drawing.FontFamily In Drawing.FontFamily.Families
+                    If fntFamily.Name = OptionsForm.gstrUnicode Then
                         bCheck = True
                     End If
                 Next
@@ -318,12 +318,11 @@ Partial Friend NotInheritable Class MainForm
                 ' FontSize was saved from a Single, so a stored "9.75" comes back as 10 after
                 ' CInt. The restored font can therefore be slightly larger or smaller than the
                 ' saved one.
-                nPtSize = CInt(GetSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(8)))
+                nPtSize = CInt(GetSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(DEFAULT_FONTSIZE)))
                 nFontStyle = CType(CInt(GetSetting(My.Application.Info.Title, "Settings", "FontStyle", CStr(0))), Drawing.FontStyle)
                 tfDefault = New Drawing.Font(sName, nPtSize, nFontStyle)
                 nFore = CInt(GetSetting(My.Application.Info.Title, "Settings", "ForeARGB", CStr(DEFAULT_FORECOLOR)))
                 nBack = CInt(GetSetting(My.Application.Info.Title, "Settings", "BackARGB", CStr(DEFAULT_BACKCOLOR)))
-                nFore = nFore : nBack = nBack
                 SetTextAndColors(tfDefault, nFore, nBack)
                 tbtnUnicode.Checked = False
                 tbtnUnicode.ToolTipText = "Switch to Unicode font from standard font"
@@ -383,8 +382,8 @@ Partial Friend NotInheritable Class MainForm
             ' Only the font settings are reset. Saved colours are kept, and the current colours
             ' stay applied.
             SaveSetting(My.Application.Info.Title, "Settings", "FontName", DEFAULT_FONTNAME)
-            SaveSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(8))
-            SaveSetting(My.Application.Info.Title, "Settings", "FontStyle", CStr(CInt(FontStyle.Regular)))
+            SaveSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(DEFAULT_FONTSIZE))
+            SaveSetting(My.Application.Info.Title, "Settings", "FontStyle", CStr(CInt(DEFAULT_FONTSTYLE)))
         Catch ex As Exception
             DisplayErrorMsg("Error in procedure " & _
                 System.Reflection.MethodBase.GetCurrentMethod().Name & ".", ex, 1, "", "")

@@ -36,8 +36,8 @@ Partial Friend NotInheritable Class MainForm
     '       RefreshAll
     '       StatusForm.Show()
 
-    Dim strStatCols(6) As String
-    Dim strDupeCols(6) As String
+    Dim strStatCols(UB_STATS) As String
+    Dim strDupeCols(UB_STATS) As String
     Dim e As Exception
     Dim ex As Security.SecurityException
 
@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class MainForm
     Dim strOldBaseLower As String   '  To test for duplicate invocations
     Dim sbTemp As System.Text.StringBuilder
 
-    Dim strO, strT, strOldFile As String
+    Dim strFileCount, strExtLower, strOldFile As String
 
     Dim wLog As System.IO.StreamWriter = Nothing
 
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class MainForm
     '  Number of files in renaming process
     i = Math.Max(1, lstFiles.Items.Count - 1)  ' Prevent possible divide by zero
 
-    strO = Format(lstFiles.Items.Count, "###,##0")
+    strFileCount = Format(lstFiles.Items.Count, "###,##0")
     Try
       mstrOldDir = tvDirs.SelectedNode.FullPath   ' Preserve the current directory path for simplicity
       ' A drive root already ends in "\", so the slash is added only when missing and base names
@@ -290,16 +290,16 @@ LogIt:
         '  That was just a way to be sure the status was 1 at this point
         strNow = mstrOldDir & mstrOldBase   ' Use strNow again
         ' The extension is compared in lower case, so ".TTF" and ".ttf" take the same branch.
-        strT = mstrNewExt.ToLower(System.Globalization.CultureInfo.InvariantCulture)
+        strExtLower = mstrNewExt.ToLower(System.Globalization.CultureInfo.InvariantCulture)
         ' Rename font file passing name components, and update log file if necessary.
         If mstrNewBase = "" Or intNameStatus = BAD_NAME Then GoTo RenameAppExtFiles   ' We know we do
         ' not call this if there is a validation error
 
-        If strT = ".ttf" Then
+        If strExtLower = ".ttf" Then
           RenameIt(intRenameOpt, mstrOldExt, ".ttf", blnLog, wLog)
-        ElseIf strT = ".otf" Then
+        ElseIf strExtLower = ".otf" Then
           RenameIt(intRenameOpt, mstrOldExt, ".otf", blnLog, wLog)
-        ElseIf strT = ".pfb" Then
+        ElseIf strExtLower = ".pfb" Then
           ' Files that may be associated with a .pfb file are renamed with it:
           ' .pfm, .afm, .inf, .mmm, .amm and .pfa
           RenameIt(intRenameOpt, mstrOldExt, ".pfb", blnLog, wLog)
@@ -328,17 +328,17 @@ LogIt:
           If My.Computer.FileSystem.FileExists(strNow & ".pfa") Then
             RenameIt(intRenameOpt, ".pfa", ".pfa", blnLog, wLog)
           End If
-        ElseIf strT = ".fon" Then
+        ElseIf strExtLower = ".fon" Then
           RenameIt(intRenameOpt, mstrOldExt, ".fon", blnLog, wLog)
-        ElseIf strT = ".eps" Then   ' PostScript font extension
+        ElseIf strExtLower = ".eps" Then   ' PostScript font extension
           RenameIt(intRenameOpt, mstrOldExt, ".eps", blnLog, wLog)
-        ElseIf strT = ".epsf" Then
+        ElseIf strExtLower = ".epsf" Then
           RenameIt(intRenameOpt, mstrOldExt, ".epsf", blnLog, wLog)
-        ElseIf strT = ".epsi" Then
+        ElseIf strExtLower = ".epsi" Then
           RenameIt(intRenameOpt, mstrOldExt, ".epsi", blnLog, wLog)
-        ElseIf strT = ".ai" Then    ' Adobe Illustrator file containing embedded font
+        ElseIf strExtLower = ".ai" Then    ' Adobe Illustrator file containing embedded font
           RenameIt(intRenameOpt, mstrOldExt, ".ai", blnLog, wLog)
-        ElseIf strT = ".ttc" Then   ' TrueType collection
+        ElseIf strExtLower = ".ttc" Then   ' TrueType collection
           RenameIt(intRenameOpt, mstrOldExt, ".ttc", blnLog, wLog)
         Else
           RenameIt(intRenameOpt, mstrOldExt, mstrNewExt, blnLog, wLog)
@@ -408,7 +408,7 @@ RenameAppExtFiles:
               ' j is skipped at 0. With 201 files i is 200, so j = 100 shows "50% of 201".
               If j > 0 Then
                 ' Show percentage complete in the main form title
-                Me.Text = CStr(100 * j \ i) & "% of " & strO
+                Me.Text = CStr(100 * j \ i) & "% of " & strFileCount
               End If
             End If
           End If
@@ -527,8 +527,7 @@ NextIteration:
         strMsg = strMsg & vbCrLf
         wLog.WriteLine(strMsg)
 
-        strT = New String("*"c, 65)
-        strMsg = strT & vbCrLf
+        strMsg = New String("*"c, 65) & vbCrLf
 
         wLog.WriteLine(strMsg)
 
