@@ -14,12 +14,12 @@ Partial Friend NotInheritable Class MainForm
 	Private Sub ListAll(ByVal intScope As Integer)
 		Dim strFileToList As String
 		Dim strListEntry As String
-		Dim iFile As Integer
+		Dim iLastIndex As Integer
 		Dim iFileIndex As Integer
 		Dim iDisplayPeriod As Integer
 		Dim iStartIndex As Integer
 		Dim iMaxIndex As Integer
-		Dim iBaseStartIndex As Integer
+		Dim iExtStartIndex As Integer
 		Dim strNewName As String
 		Dim strVersion As String
 		Dim swResults As IO.StreamWriter
@@ -48,8 +48,8 @@ Partial Friend NotInheritable Class MainForm
 
 		' Prepare the cross-reference file name and counters
 		strFileToList = mstrXrefPath
-		iFile = lstFiles.Items.Count - 1
-		iMaxIndex = Math.Max(1, iFile)
+		iLastIndex = lstFiles.Items.Count - 1
+		iMaxIndex = Math.Max(1, iLastIndex)
 		strFileCount = Format(lstFiles.Items.Count, "###,##0")
 
 		' Construct cross reference file in preparation for listing renamed files
@@ -98,24 +98,24 @@ Partial Friend NotInheritable Class MainForm
 			End If
 
 			' Display progress meter
-			If iFile >= 9 Then iDisplayPeriod = Math.Min(CInt(Math.Pow(iFile, 0.4)), 50) Else iDisplayPeriod = 2
+			If iLastIndex >= 9 Then iDisplayPeriod = Math.Min(CInt(Math.Pow(iLastIndex, 0.4)), 50) Else iDisplayPeriod = 2
 			If mstrBatchCmd <> "" Then iDisplayPeriod *= 2
 
 			lstXrefs = New List(Of String)
 
 			' Create output file
-			For iFileIndex = 0 To iFile
+			For iFileIndex = 0 To iLastIndex
 				If intScope = ALL_FILES OrElse lstFiles.GetSelected(iFileIndex) = True Then
 					strListEntry = lstFiles.Items(iFileIndex).ToString
 
 					' Set current and renamed file names
-					iBaseStartIndex = strListEntry.LastIndexOf(".")
+					iExtStartIndex = strListEntry.LastIndexOf(".")
 					' Each entry must contain a period. With none, LastIndexOf gives -1 and
 					' Substring throws, which ends the listing through the Catch below.
-					mstrOldBase = strListEntry.Substring(0, iBaseStartIndex)
+					mstrOldBase = strListEntry.Substring(0, iExtStartIndex)
 					' Only the extension is lowercased, using the invariant culture. The base
 					' keeps its case.
-					mstrOldExt = strListEntry.Substring(iBaseStartIndex, strListEntry.Length - iBaseStartIndex).ToLower(System.Globalization.CultureInfo.InvariantCulture)
+					mstrOldExt = strListEntry.Substring(iExtStartIndex, strListEntry.Length - iExtStartIndex).ToLower(System.Globalization.CultureInfo.InvariantCulture)
 					strFileToList = mstrOldDir & mstrOldBase & mstrOldExt
 
 					' Validate renamed base in order to detect (BAD) file names and also set name status
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class MainForm
 				End If
 
 				' Increment progress meter
-				If ((iFileIndex Mod iDisplayPeriod = 0) OrElse (iFileIndex = iFile)) Then
+				If ((iFileIndex Mod iDisplayPeriod = 0) OrElse (iFileIndex = iLastIndex)) Then
 					If mstrBatchCmd = "" Then
 						If StatusForm.gblnStop Then
 							Exit For

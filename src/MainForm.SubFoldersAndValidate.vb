@@ -193,25 +193,24 @@ Partial Friend NotInheritable Class MainForm
         '
         Dim blnLogOpen As Boolean
         Dim blnT1 As Boolean
-        Dim strStats(6) As String
+        Dim strStats(UB_STATS) As String
         Dim strTitle As String
         Dim strTotal As String
-        Dim strTT As String
-        Dim strT1Path As String
+        Dim strExtLower As String
+        Dim strFilePath As String
         Dim swLogFile As StreamWriter = Nothing
         Dim timeElapsed As Double
         Dim intCtr As Integer
         Dim intIntv As Integer
         Dim intNameLen As Integer
         Dim intPadCount As Integer
-        Dim intStatusInterval As Integer
-        Dim intVersion As Integer
+        Dim intProgressMax As Integer
+        Dim intFontsAdded As Integer
         Dim intExt As Integer
         Dim strVersion As String
         Dim strMsg As String
         Dim strMsgHeader As String
-        Dim strBatch As String
-        Dim strStopped As String
+        Dim strFontList As String
         Dim strCurFile As String = ""
         '
         ' Build the file list unless only selected files are processed.
@@ -231,7 +230,7 @@ Partial Friend NotInheritable Class MainForm
         Next intCtr
         ' Progress maximum is the last list index; at least 1, so a single file still gives a
         ' valid range and the percentage below never divides by zero.
-        intStatusInterval = Math.Max(1, lstFiles.Items.Count - 1)
+        intProgressMax = Math.Max(1, lstFiles.Items.Count - 1)
         strTotal = Format(lstFiles.Items.Count, "###,##0")
         Try
             mstrOldDir = tvDirs.SelectedNode.FullPath
@@ -305,7 +304,7 @@ Partial Friend NotInheritable Class MainForm
             StatusForm.lblStatus.Text = "Folder: " + AbbrevDir(tvDirs.SelectedNode.FullPath)
             StatusForm.Refresh()
             StatusForm.pbaStatus.Minimum = 0
-            StatusForm.pbaStatus.Maximum = intStatusInterval
+            StatusForm.pbaStatus.Maximum = intProgressMax
             StatusForm.pbaStatus.Value = 0
         End If
 
@@ -338,43 +337,43 @@ Partial Friend NotInheritable Class MainForm
                 intNameLen = strCurFile.LastIndexOf(".")
                 mstrOldBase = strCurFile.Substring(0, intNameLen)
                 mstrOldExt = strCurFile.Substring(intNameLen)
-                strTT = mstrOldExt.ToLower(CultureInfo.InvariantCulture)
-                If strTT = ".pfb" Then
+                strExtLower = mstrOldExt.ToLower(CultureInfo.InvariantCulture)
+                If strExtLower = ".pfb" Then
                     blnT1 = True
                 Else
                     blnT1 = False
                 End If
-                strT1Path = mstrOldDir + mstrOldBase + mstrOldExt
+                strFilePath = mstrOldDir + mstrOldBase + mstrOldExt
                 ' Only these five font types are tested; anything else counts as skipped.
-                If strTT <> ".ttf" AndAlso strTT <> ".otf" AndAlso strTT <> ".pfb" AndAlso strTT <> ".fon" AndAlso strTT <> ".ttc" Then
+                If strExtLower <> ".ttf" AndAlso strExtLower <> ".otf" AndAlso strExtLower <> ".pfb" AndAlso strExtLower <> ".fon" AndAlso strExtLower <> ".ttc" Then
                     If blnLogOpen = True Then
-                        swLogFile.WriteLine("Skipping          " + strT1Path + " and any related")
+                        swLogFile.WriteLine("Skipping          " + strFilePath + " and any related")
                     End If
                     mintStats(3) += 1
                 Else
                     If blnT1 Then
                         If My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".mmm") Then
-                            strBatch = mstrOldDir +
+                            strFontList = mstrOldDir +
                             mstrOldBase + ".pfm|" +
-                            strT1Path + "|" +
+                            strFilePath + "|" +
                             mstrOldDir +
                             mstrOldBase + ".mmm"
                         Else
-                            strBatch = mstrOldDir +
+                            strFontList = mstrOldDir +
                             mstrOldBase + ".pfm|" +
-                            strT1Path
+                            strFilePath
                         End If
                     Else
-                        strBatch = strT1Path
+                        strFontList = strFilePath
                     End If
                     ' AddFontResource returns the number of fonts added, so a value above zero
                     ' means the file can be installed. Type 1 fonts are passed as a "|" separated
                     ' list of their .pfm, .pfb and optional .mmm files.
-                    intVersion = MainModule.NativeMethods.AddFontResource(strBatch)
-                    If intVersion > 0 Then
+                    intFontsAdded = MainModule.NativeMethods.AddFontResource(strFontList)
+                    If intFontsAdded > 0 Then
                         ' The font is removed at once so the test leaves nothing loaded in the
                         ' session.
-                        MainModule.NativeMethods.RemoveFontResource(strBatch)
+                        MainModule.NativeMethods.RemoveFontResource(strFontList)
                     End If
                     ' A Type 1 font is checked under each of the seven extensions in strT1Ext,
                     ' entry 0 with no existence check and the others only if present. Any other
@@ -386,7 +385,7 @@ Partial Friend NotInheritable Class MainForm
                             mstrNewExt = mstrOldExt
                         End If
                         If intExt = 0 OrElse My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + mstrNewExt) Then
-                            ValidateIt(mstrOldDir, mstrOldBase, mstrNewExt, blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, mstrNewExt, blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         End If
                         If Not blnT1 Then
                             Exit For
@@ -396,32 +395,32 @@ Partial Friend NotInheritable Class MainForm
                     ' the image check below works the same way.
                     If OptionsForm.gblnDocFilesOpt Then
                         If My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".doc") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".doc", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".doc", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".docx") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".docx", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".docx", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".pdf") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".pdf", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".pdf", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".txt") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".txt", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".txt", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".htm") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".htm", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".htm", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".html") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".html", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".html", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".rtf") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".rtf", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".rtf", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".cfg") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".cfg", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".cfg", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         End If
                     End If
                     If OptionsForm.gblnImageFilesOpt Then
                         If My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".bmp") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".bmp", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".bmp", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".gif") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".gif", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".gif", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".jpg") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".jpg", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".jpg", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         ElseIf My.Computer.FileSystem.FileExists(mstrOldDir + mstrOldBase + ".png") Then
-                            ValidateIt(mstrOldDir, mstrOldBase, ".png", blnLogOpen, swLogFile, intVersion, blnT1)
+                            ValidateIt(mstrOldDir, mstrOldBase, ".png", blnLogOpen, swLogFile, intFontsAdded, blnT1)
                         End If
                     End If
                 End If
@@ -431,7 +430,7 @@ Partial Friend NotInheritable Class MainForm
                         StatusForm.pbaStatus.Value = intCtr
                         Application.DoEvents()
                     ElseIf intCtr > 0 Then
-                        Me.Text = CStr(((100 * intCtr) \ intStatusInterval)) + "% of " + strTotal
+                        Me.Text = CStr(((100 * intCtr) \ intProgressMax)) + "% of " + strTotal
                     End If
                 End If
                 ' Stop is ignored in batch mode because no status window is shown there.
@@ -526,8 +525,7 @@ Partial Friend NotInheritable Class MainForm
                 strTitle = strTitle + vbCrLf
                 swLogFile.WriteLine(strTitle)
                 ' 65 asterisks separate runs, since each run is appended to the same log.
-                strStopped = New String("*"c, 65)
-                strTitle = strStopped + vbCrLf
+                strTitle = New String("*"c, 65) + vbCrLf
                 swLogFile.WriteLine(strTitle)
             End If
 
@@ -563,13 +561,13 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ValidateIt(ByVal strDir As String, ByVal strBase As String, ByVal strExt As String,
-                           ByVal logopen As Boolean, ByVal swLog As StreamWriter, ByVal ireturn As Integer, ByVal blnT1 As Boolean)
+                           ByVal logopen As Boolean, ByVal swLog As StreamWriter, ByVal intFontsAdded As Integer, ByVal blnT1 As Boolean)
         Dim strMsg As String
         Dim strFileSpec As String = strDir + strBase + strExt
         Try
-            ' ireturn is the AddFontResource result passed from ValidateAll; above zero means
+            ' intFontsAdded is the AddFontResource result passed from ValidateAll; above zero means
             ' installable.
-            If ireturn > 0 Then
+            If intFontsAdded > 0 Then
                 ' A file marked "(INV)" that now installs has the prefix removed. The length test
                 ' keeps the base name from becoming empty.
                 If strBase.Length > 5 AndAlso strBase.StartsWith("(INV)") Then
