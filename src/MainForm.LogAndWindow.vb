@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class MainForm
         mlid(13).priority = 7
         ' Mac priorities are 3, 7 and 11, while Windows ones are 1, 5 and 9. No Mac entry ever
         ' ties with a Windows entry, and the bands alternate platform from 1 to 11.
-        For i = 14 To 150
+        For i = 14 To UB_MLID
             mlid(i).priority = 11
         Next i
 
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class MainForm
         For i = 12 To 54
             wlid(i).priority = 5
         Next i
-        For i = 55 To 133
+        For i = 55 To UB_WLID
             wlid(i).priority = 9
         Next i
 

@@ -215,9 +215,7 @@ Partial Friend NotInheritable Class MainForm
     ''' unchanged.
     ''' </summary>
     Private Shared Function TruncateFolderName(ByRef entry As String, ByVal limit As Integer) As String
-        Dim strShort As String
         Dim posFirst As Integer, posLast As Integer
-        Dim substr As String
         Dim ptr As Integer
         Dim result As String
 
@@ -256,10 +254,8 @@ Partial Friend NotInheritable Class MainForm
             result = entry
         Loop
 
-        substr = entry.Substring(ptr) 'to keep final "\xxxxx" chars
-        strShort = entry.Substring(0, posFirst + 1) & "..." & substr
-
-        Return strShort
+        ' The final "\xxxxx" characters are kept.
+        Return entry.Substring(0, posFirst + 1) & "..." & entry.Substring(ptr)
     End Function
     ''' <summary>
     ''' Common routine to display all error messages
@@ -363,7 +359,7 @@ Partial Friend NotInheritable Class MainForm
                 End If
                 ' An exception that was created but never thrown has no stack trace.
                 If Not ex.StackTrace Is Nothing Then
-                    strTemp = ex.StackTrace.ToString()
+                    strTemp = ex.StackTrace
                     If strTemp <> "" Then
                         tw.WriteLine("Stack trace: " & vbCrLf & strTemp)
                     End If

@@ -561,11 +561,11 @@ Partial Friend NotInheritable Class MainForm
         If intArgCount <= 1 Then Exit Sub
         Dim strCmd As String = "", _
             strDir As String = ""
-        Dim blnLeaveSound As Boolean
+        Dim blnSwitchGiven As Boolean
         Try
             ' Any valid switch sets this. It suppresses the "no folder" message below, so a
             ' command line with only switches shows no error.
-            blnLeaveSound = False
+            blnSwitchGiven = False
             mblnDirPassed = True
             mstrBatchCmd = ""
             For intArg As Integer = 1 To intArgCount - 1
@@ -580,15 +580,15 @@ Partial Friend NotInheritable Class MainForm
                             Case "d"
                                 ' reset to default
                                 DeleteSetting(My.Application.Info.Title, "Settings")
-                                blnLeaveSound = True
+                                blnSwitchGiven = True
                             Case "b"
                                 ' leave out texture files (barred)
                                 mblnNoTexture = True
-                                blnLeaveSound = True
+                                blnSwitchGiven = True
                             Case "h"
                                 ' show hex-dump only
                                 mblnHexDump = True
-                                blnLeaveSound = True
+                                blnSwitchGiven = True
                             Case "r", "y", "c", "m", "x", "v"
                                 ' batch mode instruction
                                 If mstrBatchCmd <> "" Then
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class MainForm
                                     Exit For
                                 Else
                                     mstrBatchCmd = arrArgs(intArg).Substring(1, 1).ToLower(CultureInfo.InvariantCulture)
-                                    blnLeaveSound = True
+                                    blnSwitchGiven = True
                                 End If
                             Case Else
                                 ' invalid argument
@@ -637,7 +637,7 @@ Partial Friend NotInheritable Class MainForm
             If strCmd = "" Then
                 ' display error message
                 mblnDirPassed = False
-                If Not blnLeaveSound Then
+                If Not blnSwitchGiven Then
                     MsgBox("There is no folder specified on the Font Renamer command line.", MsgBoxStyle.Critical, Application.ProductName & " Command Line Error")
                 End If
             ElseIf Not My.Computer.FileSystem.DirectoryExists(strCmd) Then
